@@ -1,0 +1,53 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents _dcPasswordOptions_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcPasswordOptions_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcPasswordOptions_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents pgvPasswordOptions As System.Windows.Forms.PropertyGrid
+    Friend WithEvents _dcUsernameOptions_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcUsernameOptions_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcUsernameOptions_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcUsernameOptions_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UTMUsernameOptions As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents gUMasks As System.Windows.Forms.DataGrid
+    Friend WithEvents UltraToolbarsDockArea1 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UltraToolbarsDockArea2 As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UTMMaskOptions As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _dcMaskOptions_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcMaskOptions_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcMaskOptions_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcMaskOptions_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents gMasks As System.Windows.Forms.DataGrid
+    Friend WithEvents UTMCharacterGroups As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _dcCharacterGroups_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcCharacterGroups_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcCharacterGroups_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcCharacterGroups_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents pgvCharacterGroups As System.Windows.Forms.PropertyGrid
+    Friend WithEvents UTMDictionaries As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _dcDictionaries_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDictionaries_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDictionaries_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDictionaries_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents pgvDictionaries As System.Windows.Forms.PropertyGrid
+    Friend WithEvents StatusBar As Infragistics.Win.UltraWinStatusBar.UltraStatusBar
+    Friend WithEvents tmElapsed As System.Windows.Forms.Timer
+    Friend WithEvents tmRemaining As System.Windows.Forms.Timer
+    Friend WithEvents cbMasks As System.Windows.Forms.ComboBox
+    Friend WithEvents cbUmasks As System.Windows.Forms.ComboBox
+    Friend WithEvents tGSel As System.Windows.Forms.Timer
+    Friend WithEvents dcDBDictionaries As TD.SandDock.DockControl
+    Friend WithEvents UTMDBDictionaries As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _dcDBDictionaries_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDBDictionaries_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDBDictionaries_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcDBDictionaries_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents pgvDBDictionaries As System.Windows.Forms.PropertyGrid
+    Friend WithEvents TTError As System.Windows.Forms.ToolTip
+    Friend WithEvents tETip As System.Windows.Forms.Timer
+    Friend WithEvents dcPronounceable As TD.SandDock.DockControl
+    Friend WithEvents UTMPronounceable As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _dcPronounceable_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _dcPronounceable_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+End Class
