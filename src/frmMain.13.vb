@@ -375,7 +375,7 @@ Partial Public Class frmMain
     End Sub
 
     'Capture RowHeaderClick
-    Private Sub gMasks_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub gMasks_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gMasks.MouseDown
         Dim vHTI As DataGrid.HitTestInfo
         vHTI = gMasks.HitTest(e.X, e.Y)
         ' Whether the row header was hit is recorded before MiniDeleteState updates the delete
@@ -387,7 +387,7 @@ Partial Public Class frmMain
         End If
         MiniDeleteState()
     End Sub
-    Private Sub gUMasks_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub gUMasks_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles gUMasks.MouseDown
         Dim vHTI As DataGrid.HitTestInfo
         vHTI = gUMasks.HitTest(e.X, e.Y)
         ' Whether the row header was hit is recorded before MiniDeleteState updates the delete
@@ -401,7 +401,7 @@ Partial Public Class frmMain
     End Sub
 
     'Other window procedures
-    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub frmMain_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         vCloseAllCanceled = False
         ' Yes closes all documents after the order step. No may be cancelled by CloseAllDocuments
         ' through vCloseAllCanceled. Cancel keeps the form open.

@@ -46,7 +46,7 @@ Partial Public Class frmMain
     ''' the key list fall through to the shared Tag, and ButtonsState runs after every click,
     ''' including keys that do nothing.
     ''' </summary>
-    Private Sub tmMainToolbars_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs)
+    Private Sub tmMainToolbars_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles tmMainToolbars.ToolClick
 
         If Not Main.vAppInitialized Then Exit Sub 'do nothing before the app is done initializing
 
@@ -272,7 +272,7 @@ Partial Public Class frmMain
     ''' Keeps the mode buttons in step with the Mode combo and caps the quantity at the trial
     ''' limit.
     ''' </summary>
-    Private Sub tmMainToolbars_ToolValueChanged(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs)
+    Private Sub tmMainToolbars_ToolValueChanged(ByVal sender As System.Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs) Handles tmMainToolbars.ToolValueChanged
 
         Dim vvalue As Integer
 
@@ -310,7 +310,7 @@ Partial Public Class frmMain
     ''' Refreshes dropdown contents just before they open, so the lists and checkmarks reflect
     ''' changes made elsewhere.
     ''' </summary>
-    Private Sub tmMainToolbars_BeforeToolDropdown(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.BeforeToolDropdownEventArgs)
+    Private Sub tmMainToolbars_BeforeToolDropdown(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.BeforeToolDropdownEventArgs) Handles tmMainToolbars.BeforeToolDropdown
 
         Select Case e.Tool.Key
             Case "Undo" : Main.vUndoList.Actions = Main.vPasswordLists(Main.vCurrentDocument).UndoActions

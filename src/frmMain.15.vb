@@ -216,11 +216,11 @@ Partial Public Class frmMain
 #End Region
 
     'Docking
-    Private Sub doclist_DocumentClosing(ByVal sender As System.Object, ByVal e As TD.SandDock.DocumentClosingEventArgs)
+    Private Sub doclist_DocumentClosing(ByVal sender As System.Object, ByVal e As TD.SandDock.DocumentClosingEventArgs) Handles doclist.DocumentClosing
         CloseDocument(e.DockControl)
     End Sub
 
-    Private Sub doclist_ActiveDocumentChanged(ByVal sender As System.Object, ByVal e As TD.SandDock.ActiveDocumentEventArgs)
+    Private Sub doclist_ActiveDocumentChanged(ByVal sender As System.Object, ByVal e As TD.SandDock.ActiveDocumentEventArgs) Handles doclist.ActiveDocumentChanged
         If doclist.ActiveDocument Is Nothing Then
             vCurrentDocument = 0
             ButtonsState()

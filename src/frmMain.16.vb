@@ -30,7 +30,7 @@ Partial Public Class frmMain
     End Enum
 
     'sets info about the active tool in informational status bar div after user clicks on a toolbar tool
-    Private Sub tmMainToolbars_AfterToolActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs)
+    Private Sub tmMainToolbars_AfterToolActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs) Handles tmMainToolbars.AfterToolActivate
 
         ' Keys must match the toolbar tool keys character for character; a key that matches no
         ' case falls through to Case Else.
@@ -148,7 +148,7 @@ Partial Public Class frmMain
 
     End Sub
     'clears info active tool info after user deactivates a toolbar tool
-    Private Sub tmMainToolbars_AfterToolDeactivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs)
+    Private Sub tmMainToolbars_AfterToolDeactivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolEventArgs) Handles tmMainToolbars.AfterToolDeactivate
 
         ' This resets the text that AfterToolActivate set, so the status bar returns to "Ready"
         ' once no tool is active.

@@ -305,10 +305,10 @@ Partial Public Class frmMain
         SetSpStatus("Applying User Settings...")
 
         LoadMiscSettings()
-        LoadToolbarLayout()
+        OpenToolbarsLayout()
 
 
-        ' This is read after LoadMiscSettings and LoadToolbarLayout, so the quantity and the
+        ' This is read after LoadMiscSettings and OpenToolbarsLayout, so the quantity and the
         ' username toggle reflect the restored toolbar rather than the designer defaults.
         vPasswordsQuantity = CType(CType(tmMainToolbars.Tools("Quantity"), Infragistics.Win.UltraWinToolbars.ComboBoxTool), Infragistics.Win.UltraWinToolbars.TextBoxTool).Text
         vUsernames = CType(tmMainToolbars.Tools("Generate Usernames"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked
@@ -382,7 +382,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frmMain_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         If vfrmLoaded = False Then
 
             SetWindow()

@@ -207,13 +207,13 @@ Partial Public Class frmMain
         CType(tmMainToolbars.Tools("Output"), StateButtonTool).Checked = Not dcOutput.Parent Is Nothing
     End Sub
     Public Sub SaveLayouts()
-        SaveToolbarLayout()
+        SaveToolbarsLayout()
         SaveDockLayout()
     End Sub
     Public Sub LoadLayouts()
         ' Layouts are restored only when vSaveSGUI is set, but SaveLayouts writes them regardless.
         If vSaveSGUI Then
-            LoadToolbarLayout()
+            OpenToolbarsLayout()
             LoadDockLayout()
         End If
     End Sub

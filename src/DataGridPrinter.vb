@@ -1,0 +1,122 @@
+Imports System.Drawing.Printing
+
+''' <summary>
+''' Prints a password list page by page. Each DrawDataGrid call draws one page of DataTable,
+''' inside the margins of PrintDocument's default page settings: the column titles of the grid,
+''' the rows from RowCount on in the grid's font, and the page number at the bottom.
+''' </summary>
+Public Class DataGridPrinter
+
+    ' The grid the list is shown in; its column titles and font are used for printing
+    Private _DtataGrid As DataGrid
+    Public Property DtataGrid() As DataGrid
+        Get
+            Return Me._DtataGrid
+        End Get
+        Set(ByVal value As DataGrid)
+            Me._DtataGrid = value
+        End Set
+    End Property
+
+    Private _PrintDocument As PrintDocument
+    Public Property PrintDocument() As PrintDocument
+        Get
+            Return Me._PrintDocument
+        End Get
+        Set(ByVal value As PrintDocument)
+            Me._PrintDocument = value
+        End Set
+    End Property
+
+    ' The rows to print
+    Private _DataTable As DataTable
+    Public Property DataTable() As DataTable
+        Get
+            Return Me._DataTable
+        End Get
+        Set(ByVal value As DataTable)
+            Me._DataTable = value
+        End Set
+    End Property
+
+    ' Number printed at the bottom of the page drawn next
+    Private _PageNumber As Integer = 1
+    Public Property PageNumber() As Integer
+        Get
+            Return Me._PageNumber
+        End Get
+        Set(ByVal value As Integer)
+            Me._PageNumber = value
+        End Set
+    End Property
+
+    ' Number of rows printed so far; the page drawn next starts with this row
+    Private _RowCount As Integer
+    Public Property RowCount() As Integer
+        Get
+            Return Me._RowCount
+        End Get
+        Set(ByVal value As Integer)
+            Me._RowCount = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Draws the next page and returns True while rows are left for further pages.
+    ''' </summary>
+    Public Function DrawDataGrid(ByVal g As Graphics) As Boolean
+        ' The area inside the margins, from the paper size (Mono's PageSettings.Bounds already
+        ' leaves the margins out, .NET's does not, so Bounds is not used)
+        Dim vSettings As PageSettings = Me.PrintDocument.DefaultPageSettings
+        Dim vWidth As Integer = vSettings.PaperSize.Width
+        Dim vHeight As Integer = vSettings.PaperSize.Height
+        If vSettings.Landscape Then
+            vWidth = vSettings.PaperSize.Height
+            vHeight = vSettings.PaperSize.Width
+        End If
+        Dim vBounds As New Rectangle(vSettings.Margins.Left, vSettings.Margins.Top, _
+            vWidth - vSettings.Margins.Left - vSettings.Margins.Right, _
+            vHeight - vSettings.Margins.Top - vSettings.Margins.Bottom)
+
+        Dim vColumns As GridColumnStylesCollection = Me.DtataGrid.TableStyles(0).GridColumnStyles
+        Dim vFont As Font = Me.DtataGrid.Font
+        Dim vHeaderFont As New Font(Me.DtataGrid.TableStyles(0).HeaderFont, FontStyle.Bold)
+        Dim vLineHeight As Single = vFont.GetHeight(g) + 4
+        Dim vColumnWidth As Single = vBounds.Width / vColumns.Count
+        Dim vFormat As New StringFormat(StringFormatFlags.NoWrap)
+        vFormat.Trimming = StringTrimming.EllipsisCharacter
+        Dim vY As Single = vBounds.Top
+        Dim i As Integer
+
+        ' Column titles, underlined
+        For i = 0 To vColumns.Count - 1
+            g.DrawString(vColumns(i).HeaderText, vHeaderFont, Brushes.Black, _
+                New RectangleF(vBounds.Left + i * vColumnWidth, vY, vColumnWidth, vLineHeight), vFormat)
+        Next
+        vY += vHeaderFont.GetHeight(g) + 4
+        g.DrawLine(Pens.Black, vBounds.Left, vY, vBounds.Right, vY)
+        vY += 4
+
+        ' Rows, as many as fit above the page number line; the cells are found by the
+        ' columns' mapping names (empty cells print as nothing)
+        Dim vBottom As Single = vBounds.Bottom - vFont.GetHeight(g) - 8
+        Do While Me.RowCount < Me.DataTable.Rows.Count And vY + vLineHeight <= vBottom
+            For i = 0 To vColumns.Count - 1
+                g.DrawString(Me.DataTable.Rows(Me.RowCount)(vColumns(i).MappingName).ToString, vFont, Brushes.Black, _
+                    New RectangleF(vBounds.Left + i * vColumnWidth, vY, vColumnWidth, vLineHeight), vFormat)
+            Next
+            vY += vLineHeight
+            Me.RowCount += 1
+        Loop
+
+        ' Page number, centred below the rows
+        Dim vPageFormat As New StringFormat
+        vPageFormat.Alignment = StringAlignment.Center
+        g.DrawString("Page " & Me.PageNumber, vFont, Brushes.Black, _
+            New RectangleF(vBounds.Left, vBounds.Bottom - vFont.GetHeight(g), vBounds.Width, vFont.GetHeight(g) + 4), vPageFormat)
+
+        vHeaderFont.Dispose()
+        Return Me.RowCount < Me.DataTable.Rows.Count
+    End Function
+
+End Class

@@ -1,0 +1,55 @@
+Imports System.Configuration
+Imports System.Net
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region " Update Check "
+
+    ''' <summary>
+    ''' Asks the update source named by the UpdateSource setting of the program's .config file for
+    ''' the latest version: its first line is the version, its second the download page. Every
+    ''' answer is recorded as LastUpdateCheck.
+    ''' </summary>
+    Private Function GetLatestVersion(ByRef vDownloadPage As String) As Version
+        Dim vLines() As String = Split(Replace(New WebClient().DownloadString(ConfigurationManager.AppSettings("UpdateSource")), vbCr, ""), vbLf)
+        SetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "LastUpdateCheck", Now.ToString)
+        vDownloadPage = vLines(1).Trim
+        Return New Version(vLines(0).Trim)
+    End Function
+
+    Private Function OfferUpdate(ByVal vLatest As Version, ByVal vDownloadPage As String) As Boolean
+        If vLatest <= New Version(Application.ProductVersion) Then Return False
+        If MsgBox("Password Generator " & vLatest.ToString & " is available (you have " & Application.ProductVersion & "). Would you like to open the download page?", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "Check for Updates") = MsgBoxResult.Yes Then
+            Process.Start(vDownloadPage)
+        End If
+        Return True
+    End Function
+
+    Public Sub CheckForUpdates()
+        Dim vDownloadPage As String = ""
+        Try
+            If Not OfferUpdate(GetLatestVersion(vDownloadPage), vDownloadPage) Then
+                MsgBox("You have the latest version of Password Generator (" & Application.ProductVersion & ").", MsgBoxStyle.Information, "Check for Updates")
+            End If
+        Catch ex As Exception
+            MsgBox("The update information cannot be reached: " & ex.Message, MsgBoxStyle.Exclamation, "Check for Updates")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Checks at start when no check is recorded or the last one is over a week old, and speaks
+    ''' only of a newer version.
+    ''' </summary>
+    Public Sub CheckForUpdatesAtStart()
+        If Not vNoLastUpdateCheck AndAlso Now.Subtract(vLastUpdateCheck).TotalDays <= 7 Then Exit Sub
+        Dim vDownloadPage As String = ""
+        Try
+            OfferUpdate(GetLatestVersion(vDownloadPage), vDownloadPage)
+        Catch
+        End Try
+    End Sub
+
+#End Region
+
+End Class
