@@ -14,6 +14,14 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Under Mono a form whose client area is all covered by its child windows gets no Paint of
+    ''' its own, so this asks for one: frmMain_Paint holds the first-show steps.
+    ''' </summary>
+    Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        Invalidate()
+    End Sub
+
+    ''' <summary>
     ''' Shows start-up progress in the status bar's first panel.
     ''' </summary>
     Private Sub SetSpStatus(ByVal vText As String)
