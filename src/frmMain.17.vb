@@ -21,6 +21,19 @@ Partial Public Class frmMain
         Invalidate()
     End Sub
 
+    Private vInClosing As Boolean
+
+    ''' <summary>
+    ''' frmMain_Closing ends with Application.Exit, which under Mono raises Closing again for this
+    ''' form; .NET does not enter it a second time, and neither does this.
+    ''' </summary>
+    Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
+        If vInClosing Then Exit Sub
+        vInClosing = True
+        MyBase.OnClosing(e)
+        vInClosing = False
+    End Sub
+
     ''' <summary>
     ''' Shows start-up progress in the status bar's first panel.
     ''' </summary>

@@ -92,7 +92,7 @@ Partial Public Class frmMain
                 UTMDBDictionaries.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Default
 
                 'Main toolbars background.
-                tmMainToolbars.Toolbars(2).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005mb.bmp")
+                tmMainToolbars.Toolbars(2).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005mb.bmp")
 
                 For Each tbprop As Infragistics.Win.UltraWinToolbars.UltraToolbar In tmMainToolbars.Toolbars
                     tbprop.Settings.GrabHandleStyle = Infragistics.Win.UltraWinToolbars.GrabHandleStyle.Double
@@ -173,21 +173,21 @@ Partial Public Class frmMain
                 Next
 
                 'Menus background.
-                tmMainToolbars.MenuSettings.IconAreaAppearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005mbv.bmp")
+                tmMainToolbars.MenuSettings.IconAreaAppearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005mbv.bmp")
                 tmMainToolbars.MenuSettings.IconAreaAppearance.ImageHAlign = Infragistics.Win.HAlign.Left
 
                 'Toolbars background.
-                tmMainToolbars.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                tmMainToolbars.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMPasswordOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMMaskOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMMaskOptions.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMUsernameOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMUsernameOptions.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMCharacterGroups.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMDictionaries.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMDBDictionaries.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
-                UTMPronounceable.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "\Data\2005tb.bmp")
+                tmMainToolbars.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                tmMainToolbars.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMPasswordOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMMaskOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMMaskOptions.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMUsernameOptions.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMUsernameOptions.Toolbars(1).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMCharacterGroups.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMDictionaries.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMDBDictionaries.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
+                UTMPronounceable.Toolbars(0).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005tb.bmp")
 
         End Select
 
