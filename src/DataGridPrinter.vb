@@ -25,6 +25,10 @@ Public Class DataGridPrinter
         End Get
         Set(ByVal value As PrintDocument)
             Me._PrintDocument = value
+            ' Mono's print preview leaves its own page collector on the document as its
+            ' PrintController, and every later preview or print would go there instead; each
+            ' preview and print sets the printer up through here, so it starts from the printer.
+            value.PrintController = New StandardPrintController
         End Set
     End Property
 
@@ -78,10 +82,23 @@ Public Class DataGridPrinter
             vWidth - vSettings.Margins.Left - vSettings.Margins.Right, _
             vHeight - vSettings.Margins.Top - vSettings.Margins.Bottom)
 
+        ' The page is drawn in hundredths of an inch. A printer's Graphics in its own unit
+        ' (Display) is in hundredths of an inch, but under Mono it then measures and clips text
+        ' in points and leaves out text low on the page, so a printer's page is drawn in points
+        ' scaled by 0.72 (the same page on .NET). A preview page is an image, one pixel to the
+        ' hundredth of an inch, which Mono draws right in its own unit and wrong in points.
+        ' Heights are taken at 100 dpi, in hundredths of an inch, whatever the unit. Mono hands
+        ' the same Graphics to every page, so its state is put back at the end.
+        Dim vState As Drawing2D.GraphicsState = g.Save()
+        If Not Me.PrintDocument.PrintController.IsPreview Then
+            g.PageUnit = GraphicsUnit.Point
+            g.ScaleTransform(0.72F, 0.72F)
+        End If
+
         Dim vColumns As GridColumnStylesCollection = Me.DtataGrid.TableStyles(0).GridColumnStyles
         Dim vFont As Font = Me.DtataGrid.Font
         Dim vHeaderFont As New Font(Me.DtataGrid.TableStyles(0).HeaderFont, FontStyle.Bold)
-        Dim vLineHeight As Single = vFont.GetHeight(g) + 4
+        Dim vLineHeight As Single = vFont.GetHeight(100) + 4
         Dim vColumnWidth As Single = vBounds.Width / vColumns.Count
         Dim vFormat As New StringFormat(StringFormatFlags.NoWrap)
         vFormat.Trimming = StringTrimming.EllipsisCharacter
@@ -93,13 +110,13 @@ Public Class DataGridPrinter
             g.DrawString(vColumns(i).HeaderText, vHeaderFont, Brushes.Black, _
                 New RectangleF(vBounds.Left + i * vColumnWidth, vY, vColumnWidth, vLineHeight), vFormat)
         Next
-        vY += vHeaderFont.GetHeight(g) + 4
+        vY += vHeaderFont.GetHeight(100) + 4
         g.DrawLine(Pens.Black, vBounds.Left, vY, vBounds.Right, vY)
         vY += 4
 
         ' Rows, as many as fit above the page number line; the cells are found by the
         ' columns' mapping names (empty cells print as nothing)
-        Dim vBottom As Single = vBounds.Bottom - vFont.GetHeight(g) - 8
+        Dim vBottom As Single = vBounds.Bottom - vFont.GetHeight(100) - 8
         Do While Me.RowCount < Me.DataTable.Rows.Count And vY + vLineHeight <= vBottom
             For i = 0 To vColumns.Count - 1
                 g.DrawString(Me.DataTable.Rows(Me.RowCount)(vColumns(i).MappingName).ToString, vFont, Brushes.Black, _
@@ -113,9 +130,10 @@ Public Class DataGridPrinter
         Dim vPageFormat As New StringFormat
         vPageFormat.Alignment = StringAlignment.Center
         g.DrawString("Page " & Me.PageNumber, vFont, Brushes.Black, _
-            New RectangleF(vBounds.Left, vBounds.Bottom - vFont.GetHeight(g), vBounds.Width, vFont.GetHeight(g) + 4), vPageFormat)
+            New RectangleF(vBounds.Left, vBounds.Bottom - vFont.GetHeight(100), vBounds.Width, vFont.GetHeight(100) + 4), vPageFormat)
 
         vHeaderFont.Dispose()
+        g.Restore(vState)
         Return Me.RowCount < Me.DataTable.Rows.Count
     End Function
 

@@ -93,6 +93,10 @@ Module Main
         vfrmTrial = New frmTrial
 
         vfrmMain = New frmMain
+        ' Shown before Initialize: SetSpStatus shows its progress in the window's status bar, and
+        ' Mono binds a list's grid to its table only once the grid's window exists, so a list
+        ' opened from the command line needs the window created.
+        vfrmMain.Show()
         vfrmMain.Initialize()
         Application.Run(vfrmMain)
     End Sub

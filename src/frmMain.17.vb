@@ -22,13 +22,33 @@ Partial Public Class frmMain
     End Sub
 
     Private vInClosing As Boolean
+    Private vInWmClose As Boolean
 
     ''' <summary>
-    ''' frmMain_Closing ends with Application.Exit, which under Mono raises Closing again for this
-    ''' form; .NET does not enter it a second time, and neither does this.
+    ''' Marks the handling of WM_CLOSE (the close box, Alt+F4, Close()), the one message that
+    ''' raises Closing in .NET.
+    ''' </summary>
+    Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
+        If m.Msg <> &H10 Then
+            MyBase.WndProc(m)
+            Exit Sub
+        End If
+        vInWmClose = True
+        Try
+            MyBase.WndProc(m)
+        Finally
+            vInWmClose = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' In .NET, Application.Exit raises FormClosing but not Closing. Mono's raises Closing too, so
+    ''' DoExit (File > Exit) would run frmMain_Closing and ask the order question a second time,
+    ''' and frmMain_Closing, which ends with Application.Exit, would enter itself again. Closing
+    ''' is let through only for WM_CLOSE, once.
     ''' </summary>
     Protected Overrides Sub OnClosing(ByVal e As System.ComponentModel.CancelEventArgs)
-        If vInClosing Then Exit Sub
+        If vInClosing Or Not vInWmClose Then Exit Sub
         vInClosing = True
         MyBase.OnClosing(e)
         vInClosing = False

@@ -79,9 +79,14 @@ Partial Public Class frmSearch
     ''' </summary>
     Public Shared Function ReplaceAll(ByVal vText As String, ByVal vNewText As String) As Integer
         Dim vCount As Integer = 0
-        For Each vRow As DataRow In vPasswordLists(vCurrentDocument).DataTable.Rows
-            If ReplaceInRow(vRow, vText, vNewText) Then vCount += 1
-        Next
+        WatchEdits(False)
+        Try
+            For Each vRow As DataRow In vPasswordLists(vCurrentDocument).DataTable.Rows
+                If ReplaceInRow(vRow, vText, vNewText) Then vCount += 1
+            Next
+        Finally
+            WatchEdits(True)
+        End Try
         If vCount > 0 Then RecordReplace(vCount)
         Return vCount
     End Function
@@ -162,13 +167,7 @@ Partial Public Class frmSearch
 
     Private Sub btnReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReplaceAll.Click
         If Not CanSearch() Then Exit Sub
-        Dim vCount As Integer
-        WatchEdits(False)
-        Try
-            vCount = ReplaceAll(txtFind.Text, txtReplace.Text)
-        Finally
-            WatchEdits(True)
-        End Try
+        Dim vCount As Integer = ReplaceAll(txtFind.Text, txtReplace.Text)
         If vCount = 0 Then
             NotFound()
         Else
@@ -235,7 +234,7 @@ Partial Public Class frmSearch
     ''' frmMain records an "Edit" undo step for a cell changed after a click in the grid; a
     ''' replacement records its own single step, so that handler is off while it writes.
     ''' </summary>
-    Private Sub WatchEdits(ByVal vOn As Boolean)
+    Private Shared Sub WatchEdits(ByVal vOn As Boolean)
         If vOn Then
             AddHandler vPasswordLists(vCurrentDocument).DataTable.ColumnChanged, AddressOf vfrmMain.DataTableColumnChanged
         Else

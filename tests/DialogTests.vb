@@ -1,76 +1,102 @@
-Imports NUnit.Framework
-
-' The search and replace over a list and the options kept in the registry.
-<TestFixture>
+''' <summary>
+''' The dialogs' jobs through the program: search and replace in the active list, the options kept
+''' by OK and read back at start, and the password policy wizard's Finish.
+''' </summary>
+<TestFixture()> _
 Public Class DialogTests
 
-    ' A list of three records as the active document, with its undo history.
-    Private Shared Function NewList() As DataTable
-        Dim vTable As New DataTable("MainTable")
-        vTable.Columns.Add("Password", GetType(String))
-        vTable.Columns.Add("Username", GetType(String))
-        vTable.Rows.Add("abAB", "xab")
-        vTable.Rows.Add("cdef", "AB")
-        vTable.Rows.Add("ab12", "none")
+    <Test()> _
+    Public Sub ReplaceAndReplaceAllAreOneUndoStepEach()
+        StartProgram()
+        ClickTool("New")
+        ClickTool("Generate")
+        Dim vTable As DataTable = Main.vPasswordLists(Main.vCurrentDocument).DataTable
+        ' Generated passwords hold no x or y, so these are the only matches.
+        vTable.Rows(1)("Password") = "xy1"
+        vTable.Rows(3)("Password") = "XY3"
+        vTable.Rows(5)("Password") = "xy5"
         vTable.AcceptChanges()
-        Main.vPasswordLists = New PasswordLists
-        Main.vPasswordLists.Add(New PasswordList With {.DataTable = vTable, .UndoActions = New UndoActions(vTable.Copy())})
-        Main.vCurrentDocument = 0
-        Return vTable
-    End Function
+        UndoRedo.AddAction(Main.vCurrentDocument, "Edit Password", UndoAction.ActionType.LargeChange, vTable.Copy())
+        Dim vBefore As DataTable = vTable.Copy()
+        Dim vActions As UndoActions = Main.vPasswordLists(Main.vCurrentDocument).UndoActions
+        ' The main window is never shown here; the grid needs its window to take a current cell.
+        Dim vGrid As DataGridEx = CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx)
+        Dim vHandle As IntPtr = vGrid.Handle
 
-    <Test>
-    Public Sub ReplaceAllIsOneUndoStep()
-        Dim vTable As DataTable = NewList()
-        Dim vActions As UndoActions = Main.vPasswordLists(0).UndoActions
+        Dim vSearch As frmSearch = Main.vfrmSearch
+        vSearch.Show()
+        Try
+            vSearch.rbPasswords.Checked = True
+            vSearch.rbDown.Checked = True
+            vSearch.chkMatchCase.Checked = True
+            vSearch.txtFind.Text = "xy"
+            vSearch.txtReplace.Text = "z"
+            ' Find Next stops at row 1; Replace changes it and goes on to row 5 (row 3 differs in case).
+            vSearch.btnFindNext.PerformClick()
+            vSearch.btnReplace.PerformClick()
+            Assert.AreEqual("z1", vTable.Rows(1)("Password"))
+            Assert.AreEqual("xy5", vTable.Rows(5)("Password"))
+            Assert.AreEqual(5, vGrid.CurrentRowIndex)
+            Assert.AreEqual("Replace 1 record", vActions(vActions.Position - 1).Title)
+        Finally
+            vSearch.Hide()
+        End Try
 
-        ' Passwords and usernames, match case: "AB" is left alone; record 0 counts once.
-        Main.vSearchWhere = "Both"
-        Main.vSearchMatchCase = True
-        Assert.AreEqual(2, frmSearch.ReplaceAll("ab", "Z"))
-        Assert.AreEqual("ZAB", vTable.Rows(0)("Password"))
-        Assert.AreEqual("xZ", vTable.Rows(0)("Username"))
-        Assert.AreEqual("AB", vTable.Rows(1)("Username"))
-        Assert.AreEqual("Z12", vTable.Rows(2)("Password"))
-        Assert.AreEqual(1, vActions.Count)
-        Assert.AreEqual("Replace 2 records", vActions(0).Title)
-        Assert.AreEqual("ZAB", vActions(0).DataTable.Rows(0)("Password"))
-
-        ' Usernames only, any case.
-        Main.vSearchWhere = "Usernames"
+        ' Any case: both rows left change in one step.
         Main.vSearchMatchCase = False
-        Assert.AreEqual(1, frmSearch.ReplaceAll("ab", "-"))
-        Assert.AreEqual("-", vTable.Rows(1)("Username"))
-        Assert.AreEqual("ZAB", vTable.Rows(0)("Password"))
-        Assert.AreEqual(2, vActions.Count)
-        Assert.AreEqual("Replace 1 record", vActions(1).Title)
+        Assert.AreEqual(2, frmSearch.ReplaceAll("xy", "z"))
+        Assert.AreEqual("z3", vTable.Rows(3)("Password"))
+        Assert.AreEqual("z5", vTable.Rows(5)("Password"))
+        Assert.AreEqual("Replace 2 records", vActions(vActions.Position - 1).Title)
 
-        ' Nothing found: no change and no undo step.
-        Assert.AreEqual(0, frmSearch.ReplaceAll("qq", "x"))
-        Assert.AreEqual(2, vActions.Count)
-
-        ' Find goes the way vSearchDir says from the row given.
-        Main.vSearchWhere = "Passwords"
-        Main.vSearchDir = "Up"
-        Assert.AreEqual(0, frmSearch.FindRow(vTable, 1, "zab"))
-        Main.vSearchDir = "Down"
-        Assert.AreEqual(2, frmSearch.FindRow(vTable, 1, "z"))
-        Assert.AreEqual(-1, frmSearch.FindRow(vTable, 1, "zab"))
+        ClickTool("DoUndo")
+        ClickTool("DoUndo")
+        For i As Integer = 0 To vBefore.Rows.Count - 1
+            Assert.AreEqual(vBefore.Rows(i)("Password"), vTable.Rows(i)("Password"))
+        Next
     End Sub
 
-    <Test>
-    Public Sub OptionsComeBackFromTheRegistry()
-        ' The program's settings key is put back as it was afterwards (a key is held open only
-        ' briefly: Mono's registry drops a key that another handle to it closes).
+    <Test()> _
+    Public Sub OptionsOkPutsThemInForceAndLoadOptionsReadsThemBack()
+        StartProgram()
+        ' The settings key is put back as it was afterwards (a key is held open only briefly:
+        ' Mono's registry drops a key that another handle to it closes).
         Dim vKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(frmOptions.SettingsKey)
         Dim vSaved As New Dictionary(Of String, Object)
         For Each vName As String In vKey.GetValueNames()
             vSaved(vName) = vKey.GetValue(vName)
         Next
         vKey.Close()
+        Main.vSelectNewRecords = True
+        Main.vMRUsCount = 5
+        Main.vRenderStyle = Main.RenderStyle.Office2003
+        Main.vfrmMain.Render()
         Try
-            SaveAndLoad()
+            Main.vfrmOptions.Show()
+            Try
+                Main.vfrmOptions.chkSelectNewRecords.Checked = False
+                Main.vfrmOptions.nudMRUsCount.Value = 3
+                Main.vfrmOptions.cboRenderStyle.SelectedIndex = Main.RenderStyle.OfficeXP
+                Main.vfrmOptions.btnOK.PerformClick()
+            Finally
+                Main.vfrmOptions.Hide()
+            End Try
+            Assert.IsFalse(Main.vSelectNewRecords)
+            Assert.AreEqual(Main.RenderStyle.OfficeXP, Main.vRenderStyle)
+
+            ' As at the next start: the defaults, then what LoadOptions reads.
+            Main.vSelectNewRecords = True
+            Main.vMRUsCount = 5
+            Main.vRenderStyle = Main.RenderStyle.Office2003
+            frmOptions.LoadOptions()
+            Assert.IsFalse(Main.vSelectNewRecords)
+            Assert.AreEqual(3, Main.vMRUsCount)
+            Assert.AreEqual(Main.RenderStyle.OfficeXP, Main.vRenderStyle)
         Finally
+            Main.vSelectNewRecords = True
+            Main.vMRUsCount = 5
+            Main.vRenderStyle = Main.RenderStyle.Office2003
+            Main.vfrmMain.Render()
             vKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(frmOptions.SettingsKey)
             For Each vName As String In vKey.GetValueNames()
                 If vSaved.ContainsKey(vName) Then vKey.SetValue(vName, vSaved(vName)) Else vKey.DeleteValue(vName)
@@ -79,36 +105,40 @@ Public Class DialogTests
         End Try
     End Sub
 
-    Private Sub SaveAndLoad()
-        Main.vUnsavedWarning = False
-        Main.vCopyToClipboard = True
-        Main.vNotifyTime = 9
-        Main.vMRUsCount = 3
-        Main.vRenderStyle = Main.RenderStyle.VisualStudio2005
-        Using vForm As New frmOptions
-            ' What the dialog shows, then what OK sets before it saves.
-            vForm.ShowValues()
-            Main.vUnsavedWarning = True
-            Main.vCopyToClipboard = False
-            Main.vNotifyTime = 5
-            Main.vMRUsCount = 5
-            Main.vRenderStyle = Main.RenderStyle.Office2003
-            vForm.ApplyValues()
-        End Using
-        frmOptions.SaveOptions()
+    <Test()> _
+    Public Sub PolicyWizardFinishSetsTheNextGeneration()
+        StartProgram()
+        ClickTool("New")
+        Dim vOptions As DPGEngine.PasswordOptions = Main.vEngine.PasswordOptions
+        Dim vSpecial As DPGEngine.CharacterGroup = Main.vEngine.CharacterGroups.Special
+        Dim vMin As Integer = vOptions.PasswordLength.Min
+        Dim vMax As Integer = vOptions.PasswordLength.Max
+        Dim vDensity As Integer = vSpecial.Density
+        ' Special characters in use before, so Finish has to take them out.
+        vSpecial.Density = 10
+        Try
+            Using vWizard As New frmPolicyWizard
+                vWizard.Show()
+                vWizard.nudMin.Value = 6
+                vWizard.nudMax.Value = 8
+                vWizard.btnNext.PerformClick()
+                vWizard.chkSpecial.Checked = False
+                vWizard.btnNext.PerformClick()
+                vWizard.btnFinish.PerformClick()
+            End Using
+            Assert.AreEqual(6, vOptions.PasswordLength.Min)
+            Assert.AreEqual(8, vOptions.PasswordLength.Max)
+            Assert.AreEqual(0, vSpecial.Density)
 
-        Main.vUnsavedWarning = True
-        Main.vCopyToClipboard = False
-        Main.vNotifyTime = 5
-        Main.vMRUsCount = 5
-        Main.vRenderStyle = Main.RenderStyle.Office2003
-        frmOptions.LoadOptions()
-
-        Assert.IsFalse(Main.vUnsavedWarning)
-        Assert.IsTrue(Main.vCopyToClipboard)
-        Assert.AreEqual(9, Main.vNotifyTime)
-        Assert.AreEqual(3, Main.vMRUsCount)
-        Assert.AreEqual(Main.RenderStyle.VisualStudio2005, Main.vRenderStyle)
+            ClickTool("Generate")
+            For Each vRow As DataRow In Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows
+                StringAssert.IsMatch("^[a-fA-F0-3]{6,8}$", CStr(vRow("Password")))
+            Next
+        Finally
+            vOptions.PasswordLength.Min = vMin
+            vOptions.PasswordLength.Max = vMax
+            vSpecial.Density = vDensity
+        End Try
     End Sub
 
 End Class

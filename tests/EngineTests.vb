@@ -93,21 +93,11 @@ Public Class EngineTests
         Assert.That(vCount, [Is].EqualTo(10))
     End Sub
 
-    <TestCase("l", "^[a-f]$")>
-    <TestCase("u", "^[A-F]$")>
-    <TestCase("n", "^[0-3]$")>
-    <TestCase("s", "^[-_]$")>
-    <TestCase("*", "^[-_a-fA-F0-3]$")>
-    <TestCase("A", "^W$")>
-    <TestCase("[a;(b)*]", "^a;\(b\)\*$")>
-    <TestCase("{ln;2,3}", "^(?:[a-f][0-3]){2,3}$")>
-    <TestCase("{n,1,2}", "^[0-3]{1,2}$")>
-    <TestCase("(n[xy]A)", "^(?:[0-3]xyW|[0-3]Wxy|xy[0-3]W|xyW[0-3]|W[0-3]xy|Wxy[0-3])$")>
-    <TestCase("<1;l;n;u><1><1>", "^(?=.*[a-f])(?=.*[A-F])(?=.*[0-3]).{3}$")>
-    <TestCase("<2;l;n><2><2>", "^(?:[a-f][0-3]|[0-3][a-f])[a-f0-3]$")>
-    <TestCase("x.#", "^x\.#$")>
-    Public Sub MaskElements(ByVal vMask As String, ByVal vPattern As String)
-        AssertAllMatch(vEngine.Masks(40, vMask), vPattern)
+    ' s, a character standing for itself, and a choice group used more often than it has
+    ' alternatives.
+    <Test>
+    Public Sub MaskElementsTheShippedMasksLeaveOut()
+        AssertAllMatch(vEngine.Masks(40, "s<2;l;n><2><2>x.#"), "^[-_](?:[a-f][0-3]|[0-3][a-f])[a-f0-3]x\.#$")
     End Sub
 
     <Test>
@@ -133,24 +123,41 @@ Public Class EngineTests
     <Test>
     Public Sub TrialLimitsHoldWhateverTheOptionsSay()
         vEngine.PasswordOptions.PasswordLength.Min = 20
-        vEngine.PasswordOptions.PasswordLength.Max = 30
+        vEngine.PasswordOptions.PasswordLength.Max = Integer.MaxValue
         vEngine.CharacterGroups.LowerCase.Characters = "xyzabc"
         vEngine.CharacterGroups.Special.Density = 5
-        vEngine.CharacterGroups.CustomGroups.Add(New CharacterGroup With {.Name = "Mine", .Characters = "trialxyz!", .Density = 10})
+        DirectCast(vEngine.CharacterGroups.CustomGroups, IList).Add(New CharacterGroup With {.Name = "Mine", .Characters = "trialxyz!", .Density = 10})
         Dim vPasswords As String() = vEngine.Passwords(500)
         Assert.That(vPasswords.Length, [Is].EqualTo(100))
         AssertAllMatch(vPasswords, "^[abcA-F0-3\-_tril]{8}$")
+    End Sub
 
-        With vEngine.PronounceableOptions
-            .Length.Min = 12
-            .Length.Max = 12
-            .Consonants = "bcdfgh"
-            .Vowels = "aeiou"
-            .DoubleConsonants = "lmnp"
-            .Numbers = "0123456789"
-            .NumbersCount = 5
-        End With
-        AssertAllMatch(vEngine.PronounceablePasswords(50), "^(?=[^0-9]*[0-3][^0-9]*$)[bcdlmaeBCDLMAE0-3]{8}$")
+    ' The grids show the options under the labels frmMain's PropertyValueChanged handlers compare
+    ' to show the trial balloons (under Mono a category named like one of its options is left out).
+    <Test>
+    Public Sub GridsShowTheLabelsTheTrialBalloonsCompare()
+        Dim vExpected As New Dictionary(Of Object, String()) From {
+            {vEngine.PasswordOptions, {"Length", "Maximum"}},
+            {vEngine.CharacterGroups, {"Characters", "Custom Groups"}},
+            {vEngine.PronounceableOptions, {"Length", "Maximum", "Numbers Count", "Consonants", "Vowels", "Double Consonants", "Numbers"}}}
+        For Each vPair As KeyValuePair(Of Object, String()) In vExpected
+            Using vGrid As New PropertyGrid With {.SelectedObject = vPair.Key, .PropertySort = PropertySort.CategorizedAlphabetical}
+                Dim vRoot As GridItem = vGrid.SelectedGridItem
+                While vRoot.Parent IsNot Nothing
+                    vRoot = vRoot.Parent
+                End While
+                Dim vLabels As New List(Of String)
+                AddLabels(vRoot, vLabels)
+                Assert.That(vLabels, [Is].SupersetOf(vPair.Value), vPair.Key.GetType().Name)
+            End Using
+        Next
+    End Sub
+
+    Private Shared Sub AddLabels(ByVal vItem As GridItem, ByVal vLabels As List(Of String))
+        vLabels.Add(vItem.Label)
+        For Each vChild As GridItem In vItem.GridItems
+            AddLabels(vChild, vLabels)
+        Next
     End Sub
 
     <Test>

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ' The password engine: password, mask, pronounceable and username generation.
 
 ' Trial limits; nothing lifts them.
@@ -22,7 +20,7 @@ Friend Module TrialLimits
     ' The characters of vChars that vAllowed holds, each once, in the order of vChars.
     Public Function Allowed(ByVal vChars As String, ByVal vAllowed As String) As String
         Dim vResult As String = ""
-        For Each c As Char In If(vChars, "")
+        For Each c As Char In vChars
             If vAllowed.IndexOf(c) >= 0 AndAlso vResult.IndexOf(c) < 0 Then vResult &= c
         Next
         Return vResult
@@ -71,14 +69,13 @@ Partial Public Class Engine
     Public Property DBDictionaries As New DBDictionariesOptions
     Public Property Options As New EngineOptions
     Public Property GenerationMode As GenMode = GenMode.Password
-    Public Property Output As DataTable
+    Public ReadOnly Property Output As New DataTable("Output")
 
     Private Shared ReadOnly vSeeds As New Random()
     Private vRandom As Random
     Private vStop As Boolean
 
     Public Sub New()
-        Output = New DataTable("Output")
         Output.Columns.Add("Time", GetType(DateTime))
         Output.Columns.Add("Event", GetType(String))
     End Sub
@@ -160,27 +157,27 @@ Partial Public Class Engine
     Private Function PickLength(ByVal vRange As LengthRange, ByVal vSource As EWSources) As Integer
         If vRange.Min > vRange.Max Then Throw New EngineWarning("Invalid Length", "The minimum length (" & vRange.Min & ") is above the maximum length (" & vRange.Max & ").", vSource)
         If vRange.Max < 1 Then Throw New EngineWarning("Invalid Length", "The maximum length must be at least 1.", vSource)
-        Return Math.Min(vRandom.Next(Math.Max(vRange.Min, 1), vRange.Max + 1), TrialLimits.MaxLength)
+        Dim vMax As Integer = Math.Min(vRange.Max, TrialLimits.MaxLength)
+        Return vRandom.Next(Math.Min(Math.Max(vRange.Min, 1), vMax), vMax + 1)
     End Function
 
 #Region " Character groups "
 
-    ' The characters a standard group gives: its Characters (or the standard set of its place)
-    ' within the trial set.
-    Friend Function GroupChars(ByVal vLetter As Char) As String
+    ' The characters a standard group gives: its Characters within the trial set; empty
+    ' Characters give the whole trial set.
+    Private Function GroupChars(ByVal vLetter As Char) As String
         With CharacterGroups
             Select Case vLetter
-                Case "l"c : Return StandardChars(.LowerCase, "abcdefghijklmnopqrstuvwxyz", TrialLimits.LowerCase)
-                Case "u"c : Return StandardChars(.UpperCase, "ABCDEFGHIJKLMNOPQRSTUVWXYZ", TrialLimits.UpperCase)
-                Case "n"c : Return StandardChars(.Numbers, "0123456789", TrialLimits.Numbers)
-                Case Else : Return StandardChars(.Special, "!""#$%&'()*+,-./:;<=>?@[\]^_`{|}~", TrialLimits.Special)
+                Case "l"c : Return StandardChars(.LowerCase, TrialLimits.LowerCase)
+                Case "u"c : Return StandardChars(.UpperCase, TrialLimits.UpperCase)
+                Case "n"c : Return StandardChars(.Numbers, TrialLimits.Numbers)
+                Case Else : Return StandardChars(.Special, TrialLimits.Special)
             End Select
         End With
     End Function
 
-    Private Function StandardChars(ByVal vGroup As CharacterGroup, ByVal vStandard As String, ByVal vAllowed As String) As String
-        If vGroup Is Nothing Then Return ""
-        Return TrialLimits.Allowed(If(String.IsNullOrEmpty(vGroup.Characters), vStandard, vGroup.Characters), vAllowed)
+    Private Function StandardChars(ByVal vGroup As CharacterGroup, ByVal vAllowed As String) As String
+        Return TrialLimits.Allowed(If(vGroup.Characters = "", vAllowed, vGroup.Characters), vAllowed)
     End Function
 
 #End Region
@@ -200,14 +197,12 @@ Partial Public Class Engine
         Dim vStandard As CharacterGroup() = {CharacterGroups.LowerCase, CharacterGroups.UpperCase, CharacterGroups.Numbers, CharacterGroups.Special}
         For i As Integer = 0 To 3
             Dim vChars As String = GroupChars("luns"(i))
-            If vStandard(i) IsNot Nothing AndAlso vStandard(i).Density > 0 AndAlso vChars <> "" Then vGroups.Add(New GroupInUse With {.Letter = "luns"(i), .Chars = vChars, .Density = vStandard(i).Density})
+            If vStandard(i).Density > 0 AndAlso vChars <> "" Then vGroups.Add(New GroupInUse With {.Letter = "luns"(i), .Chars = vChars, .Density = vStandard(i).Density})
         Next
-        If CharacterGroups.CustomGroups IsNot Nothing Then
-            For Each vGroup As CharacterGroup In CharacterGroups.CustomGroups
-                Dim vChars As String = TrialLimits.Allowed(vGroup.Characters, TrialLimits.Custom)
-                If vGroup.Density > 0 AndAlso vChars <> "" Then vGroups.Add(New GroupInUse With {.Letter = "c"c, .Chars = vChars, .Density = vGroup.Density})
-            Next
-        End If
+        For Each vGroup As CharacterGroup In CharacterGroups.CustomGroups
+            Dim vChars As String = TrialLimits.Allowed(vGroup.Characters, TrialLimits.Custom)
+            If vGroup.Density > 0 AndAlso vChars <> "" Then vGroups.Add(New GroupInUse With {.Letter = "c"c, .Chars = vChars, .Density = vGroup.Density})
+        Next
         If vGroups.Count = 0 Then Throw New EngineWarning("No Characters", "No character group with a density above 0 has characters to give.", EWSources.CharacterGroups)
 
         Dim vOrder As List(Of String) = ParseGroupOrder(PasswordOptions.GroupOrder)
@@ -224,7 +219,7 @@ Partial Public Class Engine
     Private Function ParseGroupOrder(ByVal vOrder As String) As List(Of String)
         Dim vParts As New List(Of String)
         Dim vOpen As Integer = -1
-        For i As Integer = 0 To If(vOrder, "").Length - 1
+        For i As Integer = 0 To vOrder.Length - 1
             Dim c As Char = vOrder(i)
             If c = "("c AndAlso vOpen < 0 Then
                 vOpen = i
@@ -317,7 +312,7 @@ Partial Public Class Engine
         End While
 
         ' Case by letter position.
-        Dim vMask As String = If(PronounceableOptions.LetterCaseMask, "")
+        Dim vMask As String = PronounceableOptions.LetterCaseMask
         For i As Integer = 0 To vWord.Length - 1
             If i < vMask.Length AndAlso vMask(i) = "A"c Then vWord(i) = Char.ToUpper(vWord(i))
         Next

@@ -1,14 +1,12 @@
 Imports System.ComponentModel
 
 ' The option classes the program shows in its property grids and saves as presets. They hold no
-' generic types and no events, so both the SOAP formatter and XmlSerializer can write them.
+' generic types and no events, so the SOAP formatter can write them.
+' No category shares its name with one of its properties: Mono's PropertyGrid leaves such a
+' category out.
 
 <Serializable(), TypeConverter(GetType(ExpandableObjectConverter))>
 Public Class LengthRange
-
-    Public Sub New()
-        Me.New(8, 8)
-    End Sub
 
     Public Sub New(ByVal vMin As Integer, ByVal vMax As Integer)
         Min = vMin
@@ -35,7 +33,7 @@ Public Class PasswordOptions
         AllAbsolutely = 1
     End Enum
 
-    <Category("Length"), DisplayName("Length"), Description("The minimum and maximum length of a password.")>
+    <Category("Size"), DisplayName("Length"), Description("The minimum and maximum length of a password.")>
     Public Property PasswordLength As New LengthRange(8, 8)
 
     <Category("Characters"), DisplayName("Character Type Approximation"),
@@ -70,17 +68,11 @@ End Class
 Public Class CustomGroupsCollection
     Inherits CollectionBase
 
-    Public Function Add(ByVal vGroup As CharacterGroup) As Integer
-        Return List.Add(vGroup)
-    End Function
-
-    Default Public Property Item(ByVal vIndex As Integer) As CharacterGroup
+    ' The grid's collection editor makes items of this property's type.
+    Default Public ReadOnly Property Item(ByVal vIndex As Integer) As CharacterGroup
         Get
             Return CType(List(vIndex), CharacterGroup)
         End Get
-        Set(ByVal value As CharacterGroup)
-            List(vIndex) = value
-        End Set
     End Property
 
 End Class
@@ -88,19 +80,19 @@ End Class
 <Serializable()>
 Public Class CharacterGroupsOptions
 
-    <Category("Standard Groups"), DisplayName("Lower Case"), Description("Lowercase letters (l in masks). In Trial Version: abcdef.")>
+    <Category("Standard"), DisplayName("Lower Case"), Description("Lowercase letters (l in masks). In Trial Version: abcdef.")>
     Public Property LowerCase As New CharacterGroup With {.Name = "LowerCase", .Density = 10}
 
-    <Category("Standard Groups"), DisplayName("Upper Case"), Description("Uppercase letters (u in masks). In Trial Version: ABCDEF.")>
+    <Category("Standard"), DisplayName("Upper Case"), Description("Uppercase letters (u in masks). In Trial Version: ABCDEF.")>
     Public Property UpperCase As New CharacterGroup With {.Name = "UpperCase", .Density = 10}
 
-    <Category("Standard Groups"), DisplayName("Numbers"), Description("Digits (n in masks). In Trial Version: 0123.")>
+    <Category("Standard"), DisplayName("Numbers"), Description("Digits (n in masks). In Trial Version: 0123.")>
     Public Property Numbers As New CharacterGroup With {.Name = "Numbers", .Density = 6}
 
-    <Category("Standard Groups"), DisplayName("Special"), Description("Punctuation (s in masks). In Trial Version: -_.")>
+    <Category("Standard"), DisplayName("Special"), Description("Punctuation (s in masks). In Trial Version: -_.")>
     Public Property Special As New CharacterGroup With {.Name = "Special", .Density = 0}
 
-    <Category("Custom Groups"), DisplayName("Custom Groups"), Description("Groups of your own characters, used in Password mode. In Trial Version only the characters of 'trial'.")>
+    <Category("Custom"), DisplayName("Custom Groups"), Description("Groups of your own characters, used in Password mode. In Trial Version only the characters of 'trial'.")>
     Public Property CustomGroups As New CustomGroupsCollection
 
 End Class
@@ -114,28 +106,28 @@ Public Class Pronounceable
         AtEnd = 2
     End Enum
 
-    <Category("Length"), DisplayName("Length"), Description("The minimum and maximum length of a password. In Trial Version at most 8.")>
+    <Category("Size"), DisplayName("Length"), Description("The minimum and maximum length of a password. In Trial Version at most 8.")>
     Public Property Length As New LengthRange(6, 8)
 
-    <Category("Characters"), DisplayName("Consonants"), Description("The consonants letters are taken from. In Trial Version: bcd.")>
+    <Category("Letters"), DisplayName("Consonants"), Description("The consonants letters are taken from. In Trial Version: bcd.")>
     Public Property Consonants As String = "bcdfghjklmnpqrstvwxz"
 
-    <Category("Characters"), DisplayName("Vowels"), Description("The vowels letters are taken from. In Trial Version: ae.")>
+    <Category("Letters"), DisplayName("Vowels"), Description("The vowels letters are taken from. In Trial Version: ae.")>
     Public Property Vowels As String = "aeiouy"
 
-    <Category("Characters"), DisplayName("Double Consonants"), Description("Consonants that may come doubled after a vowel. In Trial Version: lm.")>
+    <Category("Letters"), DisplayName("Double Consonants"), Description("Consonants that may come doubled after a vowel. In Trial Version: lm.")>
     Public Property DoubleConsonants As String = "clmnpst"
 
-    <Category("Numbers"), DisplayName("Numbers"), Description("The digits numbers are taken from. In Trial Version: 0123.")>
+    <Category("Digits"), DisplayName("Numbers"), Description("The digits numbers are taken from. In Trial Version: 0123.")>
     Public Property Numbers As String = "0123456789"
 
-    <Category("Numbers"), DisplayName("Numbers Count"), Description("How many digits each password has. In Trial Version at most 1.")>
+    <Category("Digits"), DisplayName("Numbers Count"), Description("How many digits each password has. In Trial Version at most 1.")>
     Public Property NumbersCount As Integer = 2
 
-    <Category("Numbers"), DisplayName("Numbers Position"), Description("Where the digits go: mixed among the letters, at the start or at the end.")>
+    <Category("Digits"), DisplayName("Numbers Position"), Description("Where the digits go: mixed among the letters, at the start or at the end.")>
     Public Property NumbersPosition As eNumbersPosition = eNumbersPosition.Mix
 
-    <Category("Characters"), DisplayName("Letter Case Mask"), Description("The case of the letters by position: A upper case, a lower case. Letters past the mask are lower case.")>
+    <Category("Letters"), DisplayName("Letter Case Mask"), Description("The case of the letters by position: A upper case, a lower case. Letters past the mask are lower case.")>
     Public Property LetterCaseMask As String = "A"
 
 End Class
@@ -143,7 +135,8 @@ End Class
 <Serializable()>
 Public Class EngineOptions
 
-    <DisplayName("Random Seed"), Description("0 gives a new seed for every generation; any other value gives the same output for the same options.")>
+    ' 0 gives a new seed for every generation; any other value gives the same output for the
+    ' same options.
     Public Property RandomSeed As Integer
 
 End Class
