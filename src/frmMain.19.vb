@@ -21,10 +21,23 @@ Partial Public Class frmMain
     Private Function OfferUpdate(ByVal vLatest As Version, ByVal vDownloadPage As String) As Boolean
         If vLatest <= New Version(Application.ProductVersion) Then Return False
         If MsgBox("Password Generator " & vLatest.ToString & " is available (you have " & Application.ProductVersion & "). Would you like to open the download page?", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "Check for Updates") = MsgBoxResult.Yes Then
-            Process.Start(vDownloadPage)
+            OpenAddress(vDownloadPage)
         End If
         Return True
     End Function
+
+    ''' <summary>
+    ''' Opens a web or mail address with the desktop's handler. Mono 6.8's Process.Start of an
+    ''' address fails before it reaches xdg-open (Cannot find the specified file), so on Unix
+    ''' xdg-open is started with the address itself, quoted as one argument.
+    ''' </summary>
+    Friend Sub OpenAddress(ByVal vAddress As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & vAddress & """")
+        Else
+            Process.Start(vAddress)
+        End If
+    End Sub
 
     Public Sub CheckForUpdates()
         Dim vDownloadPage As String = ""

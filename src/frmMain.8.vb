@@ -77,6 +77,7 @@ Partial Public Class frmMain
                     Case 3
                         CType(tmMainToolbars.Tools("imAppend"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = True
                 End Select
+                SetInsertionMode()
             End If
             'GUI State
             If vSaveSGUI Then

@@ -6,6 +6,7 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Windows.Forms
 Imports System.IO
+Imports System.Text.RegularExpressions
 Imports System.Xml
 Imports NUnit.Framework
 Imports Password_Generator
@@ -97,6 +98,34 @@ Public Class PrintExportTests
 
         Assert.Less(vRowCounts(0), vFirstPage)
         Assert.AreEqual(100, vRowCounts(vRowCounts.Count - 1))
+    End Sub
+
+    <Test()> _
+    Public Sub PrintingAfterAPreviewPutsEveryPageOnThePrinterDownToItsNumber()
+        ' Mono's print preview leaves its status dialog around its own page collector on the
+        ' document; the printer set up again prints to the printer, here into a file.
+        Dim vFile As String = Path.Combine(Path.GetTempPath(), "pg2005-print-test.ps")
+        File.Delete(vFile)
+        Dim vDocument As New PrintDocument
+        vDocument.PrintController = New PrintControllerWithStatusDialog(New PreviewPrintController)
+        vDocument.PrinterSettings.PrintToFile = True
+        vDocument.PrinterSettings.PrintFileName = vFile
+        Dim vPrinter As DataGridPrinter = NewPrinter(vDocument)
+        AddHandler vDocument.PrintPage, _
+            Sub(sender As Object, e As PrintPageEventArgs)
+                e.HasMorePages = vPrinter.DrawDataGrid(e.Graphics)
+                vPrinter.PageNumber += 1
+            End Sub
+        vDocument.Print()
+
+        ' The PostScript names the box of what was drawn on each page, in points from the foot
+        ' of the paper: the page number, an inch and a bit above it, has to be in each box.
+        Dim vBoxes As MatchCollection = Regex.Matches(File.ReadAllText(vFile), "%%PageBoundingBox: \d+ (\d+)")
+        File.Delete(vFile)
+        Assert.Greater(vBoxes.Count, 1)
+        For Each vBox As Match In vBoxes
+            Assert.Less(CInt(vBox.Groups(1).Value), 144)
+        Next
     End Sub
 
     <Test()> _

@@ -1,3 +1,6 @@
+Imports Infragistics.Win.UltraWinToolbars
+Imports Microsoft.Win32
+
 ''' <summary>
 ''' The main window's jobs, run through the program's own code as a user starts them.
 ''' </summary>
@@ -15,5 +18,174 @@ Public Class ProgramTests
         ClickTool("DoUndo")
         Assert.AreEqual(0, vList.Rows.Count)
     End Sub
+
+    <Test()> _
+    Public Sub SettingsSavedAtExitComeBackAtTheNextStart()
+        Dim vForm As frmMain = StartProgram()
+        Dim vQuantity As TextBoxTool = CType(vForm.tmMainToolbars.Tools("Quantity"), TextBoxTool)
+        ' The program's key: with no entry assembly (as under the test runner) Mono's
+        ' Application.ProductVersion is that of the calling assembly, here the program.
+        Dim vVersion As String = CType(Attribute.GetCustomAttribute(GetType(frmMain).Assembly, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute).InformationalVersion
+        Dim vKey As String = "SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(vVersion, 8) & "\\Settings\\Misc\\"
+        Dim vKept As Dictionary(Of String, Object) = KeepValues(vKey)
+        Dim vKeptQuantity As String = vQuantity.Text
+        Try
+            ClickTool("New")
+            ClickTool("Mask")
+            ClickTool("imAppend")
+            vQuantity.Text = "20"
+            RunPrivate("SaveMiscSettings")   ' at exit
+            ClickTool("Password")
+            ClickTool("imOverwriteAll")
+            vQuantity.Text = "30"
+            RunPrivate("LoadMiscSettings")   ' at the next start
+
+            Assert.AreEqual(GenMode.Mask, Main.vGenMode)
+            Assert.AreEqual(20, Main.vPasswordsQuantity)
+            Assert.IsTrue(CType(vForm.tmMainToolbars.Tools("imAppend"), StateButtonTool).Checked)
+            ClickTool("Generate")
+            ClickTool("Generate")
+            Assert.AreEqual(40, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+        Finally
+            ClickTool("Password")
+            ClickTool("imOverwriteAll")
+            vQuantity.Text = vKeptQuantity
+            PutBackValues(vKey, vKept)
+        End Try
+    End Sub
+
+    <Test()> _
+    Public Sub PresetsSavedAtExitComeBackAtTheNextStart()
+        StartProgram()
+        Dim vKept As Dictionary(Of String, Byte()) = KeepPresetFiles()
+        Dim vOptions() As Object = EngineOptions()
+        Try
+            With Main.vEngine
+                .CharacterGroups.Numbers.Density = 0
+                .Dictionaries.DefaultDictionary.MinLength = 3
+                .DBDictionaries.Dictionaries.Add(New DPGEngine.DBDictionary With {.Name = "Words", .Query = "SELECT w FROM t"})
+                .PronounceableOptions.NumbersCount = 0
+            End With
+            Main.vfrmMain.SavePresets()          ' at exit
+            Main.vEngine.CharacterGroups = New DPGEngine.CharacterGroupsOptions
+            Main.vEngine.Dictionaries = New DPGEngine.DictionariesOptions
+            Main.vEngine.DBDictionaries = New DPGEngine.DBDictionariesOptions
+            Main.vEngine.PronounceableOptions = New DPGEngine.Pronounceable
+            Main.vfrmMain.LoadPresets()          ' at the next start
+
+            With Main.vEngine
+                Assert.AreEqual(0, .CharacterGroups.Numbers.Density)
+                Assert.AreEqual(3, .Dictionaries.DefaultDictionary.MinLength)
+                Assert.AreEqual("SELECT w FROM t", .DBDictionaries.Dictionaries(0).Query)
+                Assert.AreEqual(0, .PronounceableOptions.NumbersCount)
+            End With
+            ClickTool("New")
+            ClickTool("Generate")
+            For Each vRow As DataRow In Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows
+                StringAssert.DoesNotMatch("[0-9]", CStr(vRow("Password")))
+            Next
+        Finally
+            PutBackEngineOptions(vOptions)
+            PutBackPresetFiles(vKept)
+        End Try
+    End Sub
+
+    <Test()> _
+    Public Sub ADamagedPresetShowsAMessageAndChangesNothing()
+        StartProgram()
+        Dim vKept As Dictionary(Of String, Byte()) = KeepPresetFiles()
+        Dim vOptions() As Object = EngineOptions()
+        ' The message is a modal dialog; a timer closes it, as the user would.
+        Dim vMessages As Integer = 0
+        Dim vTimer As New Timer With {.Interval = 200}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                        If vDialog.Modal Then
+                                            vMessages += 1
+                                            vDialog.Close()
+                                        End If
+                                    Next
+                                End Sub
+        Try
+            For Each vName As String In vKept.Keys
+                IO.File.Delete(PresetFile(vName))
+            Next
+            IO.File.WriteAllText(PresetFile("groups.cgp"), "<SOAP-ENV:Envelope>")
+            vTimer.Start()
+            Main.vfrmMain.LoadPresets()
+            vTimer.Stop()
+
+            Assert.AreEqual(1, vMessages)
+            Assert.AreSame(vOptions(0), Main.vEngine.CharacterGroups)
+        Finally
+            vTimer.Dispose()
+            PutBackEngineOptions(vOptions)
+            PutBackPresetFiles(vKept)
+        End Try
+    End Sub
+
+#Region " The user's settings, kept and put back around a test "
+
+    ' Runs one of frmMain's private steps, those the program takes at exit and at start only.
+    Private Shared Sub RunPrivate(ByVal vName As String)
+        GetType(frmMain).GetMethod(vName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, Nothing)
+    End Sub
+
+    Private Shared Function KeepValues(ByVal vKeyPath As String) As Dictionary(Of String, Object)
+        Dim vValues As New Dictionary(Of String, Object)
+        Dim vKey As RegistryKey = Registry.CurrentUser.CreateSubKey(vKeyPath)
+        For Each vName As String In vKey.GetValueNames()
+            vValues(vName) = vKey.GetValue(vName)
+        Next
+        vKey.Close()
+        Return vValues
+    End Function
+
+    Private Shared Sub PutBackValues(ByVal vKeyPath As String, ByVal vValues As Dictionary(Of String, Object))
+        Dim vKey As RegistryKey = Registry.CurrentUser.CreateSubKey(vKeyPath)
+        For Each vName As String In vKey.GetValueNames()
+            If Not vValues.ContainsKey(vName) Then vKey.DeleteValue(vName)
+        Next
+        For Each vValue As KeyValuePair(Of String, Object) In vValues
+            vKey.SetValue(vValue.Key, vValue.Value)
+        Next
+        vKey.Close()
+    End Sub
+
+    Private Shared Function PresetFile(ByVal vName As String) As String
+        Return IO.Path.Combine(IO.Path.Combine(Application.LocalUserAppDataPath, "Settings"), vName)
+    End Function
+
+    ' The files SavePresets writes; a missing one is kept as Nothing.
+    Private Shared Function KeepPresetFiles() As Dictionary(Of String, Byte())
+        Dim vFiles As New Dictionary(Of String, Byte())
+        For Each vName As String In New String() {"mask.pml", "umask.pml", "groups.cgp", "dictionaries.dyp", "dictionaries.dbdyp", "pronounceable.pnp"}
+            If IO.File.Exists(PresetFile(vName)) Then vFiles(vName) = IO.File.ReadAllBytes(PresetFile(vName)) Else vFiles(vName) = Nothing
+        Next
+        Return vFiles
+    End Function
+
+    Private Shared Sub PutBackPresetFiles(ByVal vFiles As Dictionary(Of String, Byte()))
+        For Each vFile As KeyValuePair(Of String, Byte()) In vFiles
+            If vFile.Value Is Nothing Then IO.File.Delete(PresetFile(vFile.Key)) Else IO.File.WriteAllBytes(PresetFile(vFile.Key), vFile.Value)
+        Next
+    End Sub
+
+    Private Shared Function EngineOptions() As Object()
+        With Main.vEngine
+            Return New Object() {.CharacterGroups, .Dictionaries, .DBDictionaries, .PronounceableOptions}
+        End With
+    End Function
+
+    Private Shared Sub PutBackEngineOptions(ByVal vOptions() As Object)
+        With Main.vEngine
+            .CharacterGroups = vOptions(0)
+            .Dictionaries = vOptions(1)
+            .DBDictionaries = vOptions(2)
+            .PronounceableOptions = vOptions(3)
+        End With
+    End Sub
+
+#End Region
 
 End Class

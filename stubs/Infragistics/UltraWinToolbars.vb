@@ -620,14 +620,18 @@ Namespace Infragistics.Win.UltraWinToolbars
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
             Dim strips As List(Of ToolStrip) = Controls.OfType(Of ToolStrip)().Where(Function(s) Bar(s).Visible).OrderBy(Function(s) Bar(s).DockedRow).ThenBy(Function(s) Bar(s).DockedColumn).ToList()
+            Dim sizes As List(Of Size) = strips.Select(Function(s) StripSize(s)).ToList()
+            Dim room As Integer = Turn(Size).Width
             Dim rowStart, along, thick As Integer
             For i As Integer = 0 To strips.Count - 1
-                If i > 0 AndAlso Bar(strips(i)).DockedRow <> Bar(strips(i - 1)).DockedRow Then
+                ' A strip that does not fit on the rest of its row starts a new one.
+                If i > 0 AndAlso (Bar(strips(i)).DockedRow <> Bar(strips(i - 1)).DockedRow OrElse along + sizes(i).Width > room) Then
                     rowStart += thick : along = 0 : thick = 0
                 End If
-                Dim ps As Size = StripSize(strips(i))
-                ' The last strip of a row takes the rest of it.
-                If i = strips.Count - 1 OrElse Bar(strips(i + 1)).DockedRow <> Bar(strips(i)).DockedRow Then ps.Width = Math.Max(Turn(Size).Width - along, ps.Width)
+                Dim ps As Size = sizes(i)
+                ' The last strip of a row takes the rest of it (tools that do not fit go to the
+                ' strip's overflow menu).
+                If i = strips.Count - 1 OrElse Bar(strips(i + 1)).DockedRow <> Bar(strips(i)).DockedRow OrElse along + ps.Width + sizes(i + 1).Width > room Then ps.Width = room - along
                 strips(i).Bounds = Turn(New Rectangle(along, rowStart, ps.Width, ps.Height))
                 along += ps.Width
                 thick = Math.Max(thick, ps.Height)
@@ -727,7 +731,8 @@ Namespace Infragistics.Win.UltraWinToolbars
             control.ContextMenuStrip = cms
         End Sub
 
-        ' The layout: per toolbar its key, visibility, docked position, row and column.
+        ' The layout: per toolbar its key, visibility, docked position, row and column; then per
+        ' state button and text or combo box tool its key and value (checked state or text).
         Public Sub SaveAsBinary(stream As Stream, saveUserCustomizations As Boolean)
             Dim w As New BinaryWriter(stream)
             w.Write(Toolbars.mList.Count)
@@ -738,9 +743,17 @@ Namespace Infragistics.Win.UltraWinToolbars
                 w.Write(tb.DockedRow)
                 w.Write(tb.DockedColumn)
             Next
+            Dim values As List(Of ToolBase) = Tools.mList.Where(Function(t) TypeOf t Is StateButtonTool OrElse TypeOf t Is TextBoxTool).ToList()
+            w.Write(values.Count)
+            For Each t As ToolBase In values
+                w.Write(t.Key)
+                w.Write(If(TypeOf t Is TextBoxTool, CType(t, TextBoxTool).Text, CStr(CType(t, StateButtonTool).Checked)))
+            Next
             w.Flush()
         End Sub
 
+        ' Reads what SaveAsBinary wrote (bytes after it are left alone). Values go through the
+        ' tools' properties, so a changed text raises ToolValueChanged.
         Public Sub LoadFromBinary(stream As Stream)
             Dim r As New BinaryReader(stream)
             For i As Integer = 1 To r.ReadInt32()
@@ -757,6 +770,12 @@ Namespace Infragistics.Win.UltraWinToolbars
                 tb.DockedColumn = column
             Next
             RequestBuild()
+            For i As Integer = 1 To r.ReadInt32()
+                Dim t As ToolBase = Tools.Find(r.ReadString())
+                Dim value As String = r.ReadString()
+                If TypeOf t Is TextBoxTool Then CType(t, TextBoxTool).Text = value
+                If TypeOf t Is StateButtonTool Then CType(t, StateButtonTool).Checked = CBool(value)
+            Next
         End Sub
 
         Protected Overrides Sub Dispose(disposing As Boolean)
@@ -862,11 +881,21 @@ Namespace Infragistics.Win.UltraWinToolbars
             UpdateItem(t, item)
         End Sub
 
-        ' The appearance's Image: an Image, or an index into ImageListSmall.
+        ' The appearance's Image: an Image, or an index into ImageListSmall. An image without a
+        ' visible pixel (art missing here) counts as none, so the tool shows its caption.
         Private Function ImageOf(t As ToolBase) As Image
             Dim img As Object = t.SharedProps.AppearancesSmall.Appearance.Image
-            If TypeOf img Is Image Then Return CType(img, Image)
-            If TypeOf img Is Integer AndAlso ImageListSmall IsNot Nothing AndAlso CInt(img) >= 0 AndAlso CInt(img) < ImageListSmall.Images.Count Then Return ImageListSmall.Images(CInt(img))
+            Dim r As Image = Nothing
+            If TypeOf img Is Image Then r = CType(img, Image)
+            If TypeOf img Is Integer AndAlso ImageListSmall IsNot Nothing AndAlso CInt(img) >= 0 AndAlso CInt(img) < ImageListSmall.Images.Count Then r = ImageListSmall.Images(CInt(img))
+            Dim b As Bitmap = TryCast(r, Bitmap)
+            If b Is Nothing Then Return r
+            Dim clear As Integer = If(ImageListSmall Is Nothing, 0, ImageListSmall.TransparentColor.ToArgb())
+            For x As Integer = 0 To b.Width - 1
+                For y As Integer = 0 To b.Height - 1
+                    If b.GetPixel(x, y).A > 0 AndAlso b.GetPixel(x, y).ToArgb() <> clear Then Return r
+                Next
+            Next
             Return Nothing
         End Function
 
@@ -938,10 +967,13 @@ Namespace Infragistics.Win.UltraWinToolbars
             menu.PerformLayout()   ' else Mono keeps a menu filled while opening too narrow
         End Sub
 
-        ' Shortcut keys of the tools, for keys pressed in the form holding the container.
+        ' Shortcut keys of the tools, for keys pressed in the form holding the container. Under
+        ' Mono without a window manager no window has the focus after a dialog closes, until a
+        ' click gives it one: keys then come without a window, and count for that form.
         Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
             If m.Msg <> &H100 AndAlso m.Msg <> &H104 Then Return False   ' WM_KEYDOWN, WM_SYSKEYDOWN
             Dim target As System.Windows.Forms.Control = System.Windows.Forms.Control.FromChildHandle(m.HWnd)
+            If m.HWnd = IntPtr.Zero AndAlso Form.ActiveForm Is Nothing Then target = mContainer
             If mContainer Is Nothing OrElse target Is Nothing OrElse target.FindForm() IsNot mContainer.FindForm() Then Return False
             Dim keyData As Integer = CInt(m.WParam.ToInt64() And &HFFFF) Or CInt(Control.ModifierKeys)
             Dim t As ToolBase = Tools.mList.Find(Function(x) x.SharedProps.Shortcut <> Shortcut.None AndAlso CInt(x.SharedProps.Shortcut) = keyData AndAlso x.SharedProps.Enabled)

@@ -288,12 +288,12 @@ Namespace TD.SandDock
                 vWidths.Add(w)
                 vTotal += w
             Next
-            ' Too many tabs for the strip: all get narrower.
+            ' Too many tabs for the strip: all get narrower (none runs under the close button).
             Dim vRoom As Integer = Width - If(mDocuments, 28, 4)
             Dim x As Integer = 2
             Dim y As Integer = If(mDocuments, 3, Height - TabHeight)
             For Each w As Integer In vWidths
-                If vTotal > vRoom Then w = Math.Max(24, w * vRoom \ vTotal)
+                If vTotal + vWidths.Count > vRoom Then w = Math.Max(1, w * (vRoom - vWidths.Count) \ vTotal)
                 vBounds.Add(New Rectangle(x, y, w, TabHeight - 3))
                 x += w + 1
             Next

@@ -1,6 +1,6 @@
 ' Stand-in for the SandDock docking library (TD.SandDock, not available here): a dockable pane or a
 ' document. It lives in a tab group of its container; Close takes it out (Parent becomes Nothing),
-' Open puts it back in the group it came from, Activate brings it to the front.
+' Open puts it back in the group it came from, Activate brings an open one to the front.
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -64,8 +64,10 @@ Namespace TD.SandDock
             Changed()
         End Sub
 
+        ' A closed pane stays closed (the program activates the panes of a mode whether or not
+        ' the user has closed them).
         Public Sub Activate()
-            IsOpen = True
+            If Not IsOpen Then Return
             If Home IsNot Nothing Then Home.SelectedControl = Me
             Changed()
         End Sub
