@@ -64,7 +64,17 @@ Namespace Infragistics.Win.UltraWinToolbars
         Public Property Appearance As AppearanceBase = New Infragistics.Win.Appearance
         Public Property FillEntireRow As DefaultableBoolean
         Public Property GrabHandleStyle As GrabHandleStyle
-        Public Property HotTrackAppearance As AppearanceBase = New Infragistics.Win.Appearance
+        ' Set to Nothing, it gives a new default appearance the next time it is read.
+        Public Property HotTrackAppearance As AppearanceBase
+            Get
+                If mHotTrackAppearance Is Nothing Then mHotTrackAppearance = New Infragistics.Win.Appearance
+                Return mHotTrackAppearance
+            End Get
+            Set(value As AppearanceBase)
+                mHotTrackAppearance = value
+            End Set
+        End Property
+        Private mHotTrackAppearance As AppearanceBase
         Public Property PaddingBottom As Integer
         Public Property PaddingLeft As Integer
         Public Property PaddingRight As Integer
