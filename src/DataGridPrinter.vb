@@ -117,6 +117,7 @@ Public Class DataGridPrinter
         ' Rows, as many as fit above the page number line; the cells are found by the
         ' columns' mapping names (empty cells print as nothing)
         Dim vBottom As Single = vBounds.Bottom - vFont.GetHeight(100) - 8
+        Dim vFirstRow As Integer = Me.RowCount
         Do While Me.RowCount < Me.DataTable.Rows.Count And vY + vLineHeight <= vBottom
             For i = 0 To vColumns.Count - 1
                 g.DrawString(Me.DataTable.Rows(Me.RowCount)(vColumns(i).MappingName).ToString, vFont, Brushes.Black, _
@@ -134,7 +135,8 @@ Public Class DataGridPrinter
 
         vHeaderFont.Dispose()
         g.Restore(vState)
-        Return Me.RowCount < Me.DataTable.Rows.Count
+        ' A page with no room for a row ends the printing rather than asking for pages forever.
+        Return Me.RowCount > vFirstRow And Me.RowCount < Me.DataTable.Rows.Count
     End Function
 
 End Class

@@ -14,7 +14,7 @@ Module GUIFunctions
     End Sub
 
     Public Sub ChangeProductEdition()
-        Process.Start("http://www.vendor.example/Products/PasswordGenerator/editions.aspx")
+        vfrmMain.OpenAddress("http://www.vendor.example/Products/PasswordGenerator/editions.aspx")
     End Sub
 
 End Module

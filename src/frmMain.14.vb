@@ -226,13 +226,13 @@ Partial Public Class frmMain
             Case "Tip of the Day"
                 vfrmStartUp.Visible = False
                 vfrmStartUp.ShowDialog()
-            Case "hValmelorHome" : Process.Start("http://www.vendor.example")
-            Case "hPWGenHome" : Process.Start("http://www.vendor.example/Products/PasswordGenerator/default.aspx")
+            Case "hValmelorHome" : OpenAddress("http://www.vendor.example")
+            Case "hPWGenHome" : OpenAddress("http://www.vendor.example/Products/PasswordGenerator/default.aspx")
             Case "Check for Updates" : CheckForUpdates()
             Case "Change Product Edition" : GUIFunctions.ChangeProductEdition()
-            Case "hBugReport" : Process.Start("mailto:bugs@vendor.example?Subject=Password Generator 2005 Bug Report")
-            Case "hComment" : Process.Start("mailto:suggestions@vendor.example?Subject=Password Generator 2005 User Comment")
-            Case "hSuggestion" : Process.Start("mailto:suggestions@vendor.example?Subject=Password Generator 2005 Suggestion")
+            Case "hBugReport" : OpenAddress("mailto:bugs@vendor.example?Subject=Password Generator 2005 Bug Report")
+            Case "hComment" : OpenAddress("mailto:suggestions@vendor.example?Subject=Password Generator 2005 User Comment")
+            Case "hSuggestion" : OpenAddress("mailto:suggestions@vendor.example?Subject=Password Generator 2005 Suggestion")
             Case "hOrdering" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "OrderInfo.htm")
             Case "Contact and Support Information" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "ContactSupport.htm")
             Case "hAbout" : Main.vfrmAbout.ShowDialog()

@@ -63,7 +63,7 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub DoOrder()
-        Process.Start("http://www.vendor.example/Products/PasswordGenerator/order.aspx")
+        OpenAddress("http://www.vendor.example/Products/PasswordGenerator/order.aspx")
     End Sub
 
 End Class

@@ -102,12 +102,12 @@ Public Class PrintExportTests
 
     <Test()> _
     Public Sub PrintingAfterAPreviewPutsEveryPageOnThePrinterDownToItsNumber()
-        ' Mono's print preview leaves its status dialog around its own page collector on the
-        ' document; the printer set up again prints to the printer, here into a file.
+        ' Mono's print preview leaves its own page collector on the document; the printer set
+        ' up again prints to the printer, here into a file.
         Dim vFile As String = Path.Combine(Path.GetTempPath(), "pg2005-print-test.ps")
         File.Delete(vFile)
         Dim vDocument As New PrintDocument
-        vDocument.PrintController = New PrintControllerWithStatusDialog(New PreviewPrintController)
+        vDocument.PrintController = New PreviewPrintController
         vDocument.PrinterSettings.PrintToFile = True
         vDocument.PrinterSettings.PrintFileName = vFile
         Dim vPrinter As DataGridPrinter = NewPrinter(vDocument)
