@@ -1,13 +1,9 @@
-Option Strict Off
-
 Imports System.Configuration
 Imports System.IO
-Imports NUnit.Framework
-Imports Password_Generator
 
 ''' <summary>
 ''' The update check at start (frmMain.CheckForUpdatesAtStart) against the update server's
-''' stand-in, a latest.txt file named by the UpdateSource setting of the test's own .config file.
+''' stand-in, a latest.txt file named by the UpdateSource setting of the tests' own .config file.
 ''' </summary>
 <TestFixture()> _
 Public Class UpdateTests
@@ -17,21 +13,17 @@ Public Class UpdateTests
         ' The program's version, as its own code sees Application.ProductVersion
         Dim vMain As frmMain = StartProgram()
         Dim vVersion As String = vMain.ProductVersion
-        Dim vLatest As String = Path.Combine(Path.GetTempPath(), "pg2005-latest-test.txt")
+        Dim vLatest As String = New Uri(ConfigurationManager.AppSettings("UpdateSource")).LocalPath
         File.WriteAllText(vLatest, vVersion & vbLf & "http://www.vendor.example/Products/PasswordGenerator/download.aspx" & vbLf)
-        Dim vConfig As Configuration = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
-        vConfig.AppSettings.Settings.Remove("UpdateSource")
-        vConfig.AppSettings.Settings.Add("UpdateSource", New Uri(vLatest).AbsoluteUri)
-        vConfig.Save()
-        ConfigurationManager.RefreshSection("appSettings")
         Main.vNoLastUpdateCheck = True
         Dim vBefore As Date = Now.AddSeconds(-1)
 
         ' A newer version would stop here on its message box.
         vMain.CheckForUpdatesAtStart()
 
-        Dim vChecked As String = GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(vVersion, 8) & "\\Settings\\Misc\\", "LastUpdateCheck", False)
         File.Delete(vLatest)
+        Dim vChecked As String = GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(vVersion, 8) & "\\Settings\\Misc\\", "LastUpdateCheck", False)
+        Assert.IsNotEmpty(vChecked, "no check recorded")
         Assert.GreaterOrEqual(CDate(vChecked), vBefore)
     End Sub
 
