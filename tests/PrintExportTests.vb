@@ -12,8 +12,8 @@ Imports NUnit.Framework
 Imports Password_Generator
 
 ''' <summary>
-''' Printing a password list page by page through DataGridPrinter, and the Excel export through
-''' the late-bound "Excel.Application" object. Under Mono, page settings need an installed printer
+''' Printing a password list page by page through DataGridPrinter, and the program's Excel export,
+''' which reaches the late-bound "Excel.Application" object. Under Mono, page settings need an installed printer
 ''' (a CUPS queue), and the grid needs an X display.
 ''' </summary>
 <TestFixture()> _
@@ -129,22 +129,25 @@ Public Class PrintExportTests
     End Sub
 
     <Test()> _
-    Public Sub ExcelStandInWritesTheHeaderAndTheRows()
-        ' The calls ExportToExcel makes, late-bound
-        Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.xls")
-        Dim vExcel As Object = CreateObject("Excel.Application")
-        Dim vBook As Object = vExcel.Workbooks.Add
-        Dim vArr(2, 1) As String
+    Public Sub ExportToExcelWritesTheHeaderAndTheRows()
+        ' frmMain's .xls export, which reaches Excel (here its stand-in) by CreateObject
+        StartProgram()
+        ClickTool("New")
         For i As Integer = 0 To 2
-            vArr(i, 0) = "pass" & i
-            vArr(i, 1) = "user" & i
+            Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {"pass" & i, "user" & i})
         Next
-        Dim vSheet As Object = vBook.Worksheets(1)
-        vSheet.Range("A1").Value = "Password"
-        vSheet.Range("B1").Value = "Username"
-        vSheet.Range("A2").Resize(3, 2).Value = vArr
-        vBook.SaveAs(vPath)
-        vExcel.Quit()
+        Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.xls")
+        ' Without Excel the program says so in a message box; the timer closes it, so the test
+        ' fails on the missing file instead of waiting.
+        Dim vTimer As New Timer With {.Interval = 500}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                        If vDialog.Modal Then vDialog.Close()
+                                    Next
+                                End Sub
+        vTimer.Start()
+        GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, vPath})
+        vTimer.Dispose()
 
         ' Read back as a SpreadsheetML workbook: four rows of two cells
         Dim vXml As New XmlDocument
