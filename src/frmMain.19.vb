@@ -13,7 +13,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function GetLatestVersion(ByRef vDownloadPage As String) As Version
         Dim vLines() As String = Split(Replace(New WebClient().DownloadString(ConfigurationManager.AppSettings("UpdateSource")), vbCr, ""), vbLf)
-        SetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "LastUpdateCheck", Now.ToString)
+        SetKeyValue(frmOptions.SettingsKey, "LastUpdateCheck", Now.ToString)
         vDownloadPage = vLines(1).Trim
         Return New Version(vLines(0).Trim)
     End Function

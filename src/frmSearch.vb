@@ -78,10 +78,18 @@ Partial Public Class frmSearch
     ''' records changed.
     ''' </summary>
     Public Shared Function ReplaceAll(ByVal vText As String, ByVal vNewText As String) As Integer
+        Return ReplaceIn(vPasswordLists(vCurrentDocument).DataTable.Rows, vText, vNewText)
+    End Function
+
+    ''' <summary>
+    ''' Replaces in the given records of the active list, as one undo step; returns the number of
+    ''' records changed.
+    ''' </summary>
+    Private Shared Function ReplaceIn(ByVal vRows As IEnumerable, ByVal vText As String, ByVal vNewText As String) As Integer
         Dim vCount As Integer = 0
         WatchEdits(False)
         Try
-            For Each vRow As DataRow In vPasswordLists(vCurrentDocument).DataTable.Rows
+            For Each vRow As DataRow In vRows
                 If ReplaceInRow(vRow, vText, vNewText) Then vCount += 1
             Next
         Finally
@@ -155,12 +163,7 @@ Partial Public Class frmSearch
         Dim vTable As DataTable = vPasswordLists(vCurrentDocument).DataTable
         ' The match found last is replaced while it is still the current row; then the next one is found.
         If vLastFound > -1 And vLastFound < vTable.Rows.Count And ActiveGrid().CurrentRowIndex = vLastFound Then
-            WatchEdits(False)
-            Try
-                If ReplaceInRow(vTable.Rows(vLastFound), txtFind.Text, txtReplace.Text) Then RecordReplace(1)
-            Finally
-                WatchEdits(True)
-            End Try
+            ReplaceIn(New DataRow() {vTable.Rows(vLastFound)}, txtFind.Text, txtReplace.Text)
         End If
         FindNext()
     End Sub

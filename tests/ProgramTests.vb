@@ -23,10 +23,7 @@ Public Class ProgramTests
     Public Sub SettingsSavedAtExitComeBackAtTheNextStart()
         Dim vForm As frmMain = StartProgram()
         Dim vQuantity As TextBoxTool = CType(vForm.tmMainToolbars.Tools("Quantity"), TextBoxTool)
-        ' The program's key: with no entry assembly (as under the test runner) Mono's
-        ' Application.ProductVersion is that of the calling assembly, here the program.
-        Dim vVersion As String = CType(Attribute.GetCustomAttribute(GetType(frmMain).Assembly, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute).InformationalVersion
-        Dim vKey As String = "SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(vVersion, 8) & "\\Settings\\Misc\\"
+        Dim vKey As String = frmOptions.SettingsKey
         Dim vKept As Dictionary(Of String, Object) = KeepValues(vKey)
         Dim vKeptQuantity As String = vQuantity.Text
         Try

@@ -22,7 +22,7 @@ Public Class UpdateTests
         vMain.CheckForUpdatesAtStart()
 
         File.Delete(vLatest)
-        Dim vChecked As String = GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(vVersion, 8) & "\\Settings\\Misc\\", "LastUpdateCheck", False)
+        Dim vChecked As String = GetKeyValue(frmOptions.SettingsKey, "LastUpdateCheck", False)
         Assert.IsNotEmpty(vChecked, "no check recorded")
         Assert.GreaterOrEqual(CDate(vChecked), vBefore)
     End Sub
