@@ -1179,7 +1179,7 @@ Partial Public Class frmMain
         ButtonTool112.SharedProps.Caption = "Password &Policy Wizard..."
         ButtonTool112.SharedProps.Category = "Tools"
         ButtonTool112.SharedProps.ShowInCustomizer = False
-        ButtonTool112.SharedProps.Visible = True
+        ButtonTool112.SharedProps.Visible = False
         appearance685.Image = 40
         ButtonTool113.SharedProps.AppearancesSmall.Appearance = appearance685
         ButtonTool113.SharedProps.Caption = "&Database Export Wizard..."

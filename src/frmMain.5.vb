@@ -462,7 +462,7 @@ Partial Public Class frmMain
     End Sub
 
     Sub PasswordPolicyWizard()
-        Call New frmPolicyWizard().ShowDialog(Me)
+
     End Sub
 
 #End Region

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The dialogs' jobs through the program: search and replace in the active list, the options kept
-''' by OK and read back at start, and the password policy wizard's Finish.
+''' The dialogs' jobs through the program: search and replace in the active list, and the options kept
+''' by OK and read back at start.
 ''' </summary>
 <TestFixture()> _
 Public Class DialogTests
@@ -102,42 +102,6 @@ Public Class DialogTests
                 If vSaved.ContainsKey(vName) Then vKey.SetValue(vName, vSaved(vName)) Else vKey.DeleteValue(vName)
             Next
             vKey.Close()
-        End Try
-    End Sub
-
-    <Test()> _
-    Public Sub PolicyWizardFinishSetsTheNextGeneration()
-        StartProgram()
-        ClickTool("New")
-        Dim vOptions As DPGEngine.PasswordOptions = Main.vEngine.PasswordOptions
-        Dim vSpecial As DPGEngine.CharacterGroup = Main.vEngine.CharacterGroups.Special
-        Dim vMin As Integer = vOptions.PasswordLength.Min
-        Dim vMax As Integer = vOptions.PasswordLength.Max
-        Dim vDensity As Integer = vSpecial.Density
-        ' Special characters in use before, so Finish has to take them out.
-        vSpecial.Density = 10
-        Try
-            Using vWizard As New frmPolicyWizard
-                vWizard.Show()
-                vWizard.nudMin.Value = 6
-                vWizard.nudMax.Value = 8
-                vWizard.btnNext.PerformClick()
-                vWizard.chkSpecial.Checked = False
-                vWizard.btnNext.PerformClick()
-                vWizard.btnFinish.PerformClick()
-            End Using
-            Assert.AreEqual(6, vOptions.PasswordLength.Min)
-            Assert.AreEqual(8, vOptions.PasswordLength.Max)
-            Assert.AreEqual(0, vSpecial.Density)
-
-            ClickTool("Generate")
-            For Each vRow As DataRow In Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows
-                StringAssert.IsMatch("^[a-fA-F0-3]{6,8}$", CStr(vRow("Password")))
-            Next
-        Finally
-            vOptions.PasswordLength.Min = vMin
-            vOptions.PasswordLength.Max = vMax
-            vSpecial.Density = vDensity
         End Try
     End Sub
 

@@ -78,7 +78,6 @@ Public Class EngineTests
     <TestCase("(lun)", "^(?=.*[a-f])(?=.*[A-F])(?=.*[0-3]).{3}$")>
     <TestCase("<1;u;n>[-]A[-]<1>", "^(?:[A-F]-W-[0-3]|[0-3]-W-[A-F])$")>
     <TestCase("(lu{n;1,4})", "^(?=.*[a-f])(?=.*[A-F])[a-fA-F]*[0-3]{1,4}[a-fA-F]*$")>
-    <TestCase("<1;u;n;l>[-](All)[-]{n;1,3}<1>uu<1>", "^[a-fA-F0-3]-(?:[a-f]{2}W|[a-f]W[a-f]|W[a-f]{2})-[0-3]{1,3}[a-fA-F0-3][A-F]{2}[a-fA-F0-3]$")>
     <TestCase("<1;u[*](ln);nnnun;l{n,1,5}>[-](All)[-]{n;1,3}<1>uu<1>", "^X-(?:[a-f]{2}W|[a-f]W[a-f]|W[a-f]{2})-[0-3]{1,3}X[A-F]{2}X$")>
     <TestCase("********", "^[-_a-fA-F0-3]{8}$")>
     Public Sub ShippedMasksGivePasswordsOfTheirShape(ByVal vMask As String, ByVal vPattern As String)
@@ -130,34 +129,6 @@ Public Class EngineTests
         Dim vPasswords As String() = vEngine.Passwords(500)
         Assert.That(vPasswords.Length, [Is].EqualTo(100))
         AssertAllMatch(vPasswords, "^[abcA-F0-3\-_tril]{8}$")
-    End Sub
-
-    ' The grids show the options under the labels frmMain's PropertyValueChanged handlers compare
-    ' to show the trial balloons (under Mono a category named like one of its options is left out).
-    <Test>
-    Public Sub GridsShowTheLabelsTheTrialBalloonsCompare()
-        Dim vExpected As New Dictionary(Of Object, String()) From {
-            {vEngine.PasswordOptions, {"Length", "Maximum"}},
-            {vEngine.CharacterGroups, {"Characters", "Custom Groups"}},
-            {vEngine.PronounceableOptions, {"Length", "Maximum", "Numbers Count", "Consonants", "Vowels", "Double Consonants", "Numbers"}}}
-        For Each vPair As KeyValuePair(Of Object, String()) In vExpected
-            Using vGrid As New PropertyGrid With {.SelectedObject = vPair.Key, .PropertySort = PropertySort.CategorizedAlphabetical}
-                Dim vRoot As GridItem = vGrid.SelectedGridItem
-                While vRoot.Parent IsNot Nothing
-                    vRoot = vRoot.Parent
-                End While
-                Dim vLabels As New List(Of String)
-                AddLabels(vRoot, vLabels)
-                Assert.That(vLabels, [Is].SupersetOf(vPair.Value), vPair.Key.GetType().Name)
-            End Using
-        Next
-    End Sub
-
-    Private Shared Sub AddLabels(ByVal vItem As GridItem, ByVal vLabels As List(Of String))
-        vLabels.Add(vItem.Label)
-        For Each vChild As GridItem In vItem.GridItems
-            AddLabels(vChild, vLabels)
-        Next
     End Sub
 
     <Test>

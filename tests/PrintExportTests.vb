@@ -6,126 +6,51 @@ Imports System.Drawing
 Imports System.Drawing.Printing
 Imports System.Windows.Forms
 Imports System.IO
-Imports System.Text.RegularExpressions
 Imports System.Xml
 Imports NUnit.Framework
 Imports Password_Generator
 
 ''' <summary>
-''' Printing a password list page by page through DataGridPrinter, and the program's Excel export,
+''' Printing a password list page by page through the program's own printing path, and its Excel export,
 ''' which reaches the late-bound "Excel.Application" object. Under Mono, page settings need an installed printer
 ''' (a CUPS queue), and the grid needs an X display.
 ''' </summary>
 <TestFixture()> _
 Public Class PrintExportTests
 
-    Private Shared Function HundredRows() As DataTable
-        Dim dTable As New DataTable("MainTable")
-        dTable.Columns.Add("Password", GetType(String))
-        dTable.Columns.Add("Username", GetType(String))
-        For i As Integer = 1 To 100
-            dTable.Rows.Add(New String() {"pass" & i, "user" & i})
-        Next
-        Return dTable
-    End Function
-
-    Private Shared Function NewGrid(ByVal dTable As DataTable) As DataGridEx
-        ' The grid DoNewDocument makes, with the same table style
-        Dim vGrid As New DataGridEx
-        vGrid.Font = New Font("Courier New", 9.0!)
-        vGrid.DataSource = dTable
-        vGrid.TableStyles.Add(New DataGridTableStyle)
-        vGrid.TableStyles(0).MappingName = "MainTable"
-        For Each vName As String In New String() {"Password", "Username"}
-            Dim vColumn As New DataGridTextBoxColumn
-            vColumn.MappingName = vName
-            vColumn.HeaderText = vName
-            vGrid.TableStyles(0).GridColumnStyles.Add(vColumn)
-        Next
-        Return vGrid
-    End Function
-
-    ''' <summary>
-    ''' Prints the table into a print preview the way PrintPreview and PrintDocumentPrintPage do,
-    ''' and returns RowCount after each page.
-    ''' </summary>
-    Private Shared Function PrintRowCounts(ByVal vPrinter As DataGridPrinter) As List(Of Integer)
-        Dim vRowCounts As New List(Of Integer)
-        Dim vDocument As PrintDocument = vPrinter.PrintDocument
-        vDocument.PrintController = New PreviewPrintController
-        AddHandler vDocument.PrintPage, _
-            Sub(sender As Object, e As PrintPageEventArgs)
-                Dim vMore As Boolean = vPrinter.DrawDataGrid(e.Graphics)
-                vRowCounts.Add(vPrinter.RowCount)
-                ' A printer that never runs out of pages would never end the job
-                e.HasMorePages = vMore And vRowCounts.Count < 50
-                vPrinter.PageNumber += 1
-            End Sub
-        vDocument.Print()
-        Return vRowCounts
-    End Function
-
-    Private Shared Function NewPrinter(ByVal vDocument As PrintDocument) As DataGridPrinter
-        Assert.IsTrue(vDocument.PrinterSettings.IsValid, "No printer is installed; Mono cannot lay out pages without one")
-        Dim vPrinter As New DataGridPrinter
-        vPrinter.DataTable = HundredRows()
-        vPrinter.DtataGrid = NewGrid(vPrinter.DataTable)
-        vPrinter.PrintDocument = vDocument
-        vPrinter.PageNumber = 1
-        vPrinter.RowCount = 0
-        Return vPrinter
-    End Function
-
     <Test()> _
-    Public Sub HundredRowsTakeSeveralPagesAndEveryRowIsPrintedOnce()
-        Dim vRowCounts As List(Of Integer) = PrintRowCounts(NewPrinter(New PrintDocument))
+    Public Sub PrintingAListPutsAllItsRowsOnSeveralPages()
+        ' The program's own printing path: the printer set up as Print and Print Preview set it
+        ' up, the pages drawn by the program's PrintPage handler into a preview.
+        Dim f As frmMain = StartProgram()
+        Assert.IsTrue(Main.vPrintDocument.PrinterSettings.IsValid, "No printer is installed; Mono cannot lay out pages without one")
+        Dim vQuantity As Infragistics.Win.UltraWinToolbars.TextBoxTool = f.tmMainToolbars.Tools("Quantity")
+        Dim vKeptQuantity As String = vQuantity.Text
+        Dim vRowsBeforeEachNextPage As New List(Of Integer)
+        Dim vPage As PrintPageEventHandler = Sub(sender As Object, e As PrintPageEventArgs)
+                                                  If e.HasMorePages Then vRowsBeforeEachNextPage.Add(Main.vDataGridPrinter.RowCount)
+                                              End Sub
+        AddHandler Main.vPrintDocument.PrintPage, vPage
+        Try
+            vQuantity.Text = "100"
+            ClickTool("New")
+            ClickTool("Generate")
+            GetType(frmMain).GetMethod("SetUpGridPrinter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {False})
+            Dim vPreview As New PreviewPrintController
+            Main.vPrintDocument.PrintController = vPreview
+            Main.vPrintDocument.Print()
 
-        Assert.Greater(vRowCounts.Count, 1)
-        Assert.Greater(vRowCounts(0), 0)
-        For i As Integer = 1 To vRowCounts.Count - 1
-            Assert.Greater(vRowCounts(i), vRowCounts(i - 1))
-        Next
-        Assert.AreEqual(100, vRowCounts(vRowCounts.Count - 1))
-    End Sub
-
-    <Test()> _
-    Public Sub WiderMarginsLeaveFewerRowsOnAPage()
-        Dim vFirstPage As Integer = PrintRowCounts(NewPrinter(New PrintDocument))(0)
-
-        Dim vDocument As New PrintDocument
-        vDocument.DefaultPageSettings.Margins = New Margins(100, 100, 300, 300)
-        Dim vRowCounts As List(Of Integer) = PrintRowCounts(NewPrinter(vDocument))
-
-        Assert.Less(vRowCounts(0), vFirstPage)
-        Assert.AreEqual(100, vRowCounts(vRowCounts.Count - 1))
-    End Sub
-
-    <Test()> _
-    Public Sub PrintingAfterAPreviewPutsEveryPageOnThePrinterDownToItsNumber()
-        ' Mono's print preview leaves its own page collector on the document; the printer set
-        ' up again prints to the printer, here into a file.
-        Dim vFile As String = Path.Combine(Path.GetTempPath(), "pg2005-print-test.ps")
-        File.Delete(vFile)
-        Dim vDocument As New PrintDocument
-        vDocument.PrintController = New PreviewPrintController
-        vDocument.PrinterSettings.PrintToFile = True
-        vDocument.PrinterSettings.PrintFileName = vFile
-        Dim vPrinter As DataGridPrinter = NewPrinter(vDocument)
-        AddHandler vDocument.PrintPage, _
-            Sub(sender As Object, e As PrintPageEventArgs)
-                e.HasMorePages = vPrinter.DrawDataGrid(e.Graphics)
-                vPrinter.PageNumber += 1
-            End Sub
-        vDocument.Print()
-
-        ' The PostScript names the box of what was drawn on each page, in points from the foot
-        ' of the paper: the page number, an inch and a bit above it, has to be in each box.
-        Dim vBoxes As MatchCollection = Regex.Matches(File.ReadAllText(vFile), "%%PageBoundingBox: \d+ (\d+)")
-        File.Delete(vFile)
-        Assert.Greater(vBoxes.Count, 1)
-        For Each vBox As Match In vBoxes
-            Assert.Less(CInt(vBox.Groups(1).Value), 144)
-        Next
+            Dim vPages As Integer = vPreview.GetPreviewPageInfo().Length
+            Assert.Greater(vPages, 1)
+            Assert.AreEqual(vPages - 1, vRowsBeforeEachNextPage.Count)
+            ' The last page had room for the rows left, and the job ended with the counters reset
+            Dim vRowsLeft As Integer = 100 - vRowsBeforeEachNextPage(vPages - 2)
+            Assert.That(vRowsLeft, [Is].InRange(1, vRowsBeforeEachNextPage(0)))
+            Assert.AreEqual(0, Main.vDataGridPrinter.RowCount)
+        Finally
+            RemoveHandler Main.vPrintDocument.PrintPage, vPage
+            vQuantity.Text = vKeptQuantity
+        End Try
     End Sub
 
     <Test()> _

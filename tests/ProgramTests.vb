@@ -8,7 +8,7 @@ Imports Microsoft.Win32
 Public Class ProgramTests
 
     <Test()> _
-    Public Sub NewListThenGenerateFillsItAndUndoEmptiesIt()
+    Public Sub NewListThenGenerateFillsItUndoEmptiesItAndRedoFillsItAgain()
         StartProgram()
         ClickTool("New")
         Dim vList As DataTable = Main.vPasswordLists(Main.vCurrentDocument).DataTable
@@ -17,6 +17,8 @@ Public Class ProgramTests
         StringAssert.IsMatch("^[a-fA-F0-3]{8}$", CStr(vList.Rows(0)("Password")))
         ClickTool("DoUndo")
         Assert.AreEqual(0, vList.Rows.Count)
+        ClickTool("DoRedo")
+        Assert.AreEqual(Main.vPasswordsQuantity, vList.Rows.Count)
     End Sub
 
     <Test()> _

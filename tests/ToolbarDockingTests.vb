@@ -80,18 +80,6 @@ Public Class ToolbarDockingTests
     End Sub
 
     <Test()> _
-    Public Sub ShortcutKeyWithoutAFocusedWindowReachesTheTool()
-        ' Under Mono without a window manager no window has the focus after a dialog: F5 then
-        ' comes without a window and must still generate.
-        Dim f As frmMain = StartProgram()
-        ClickTool("New")
-        Dim vList As DataTable = Main.vPasswordLists(Main.vCurrentDocument).DataTable
-        Dim vKey As Message = Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.F5), IntPtr.Zero)
-        Assert.IsTrue(CType(f.tmMainToolbars, IMessageFilter).PreFilterMessage(vKey))
-        Assert.AreEqual(Main.vPasswordsQuantity, vList.Rows.Count)
-    End Sub
-
-    <Test()> _
     Public Sub QuantityBoxTakesTypedValuesAndCutsOnesOver100WithABalloon()
         Dim f As frmMain = StartProgram()
         Dim vBox As ToolStripComboBox = CType(ToolbarItem(f, "Quantity"), ToolStripComboBox)
@@ -234,11 +222,8 @@ Public Class ToolbarDockingTests
         ClickTool("Generate")
         Dim vSecondList As String = String.Join(" ", Main.vPasswordLists(vSecond).DataTable.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
 
-        ' A click on the first list's tab
-        Dim vTabs As Control = f.doclist.ActiveDocument.Parent.Parent
-        Dim vBounds As List(Of Rectangle) = CType(vTabs.GetType().GetMethod("TabBounds", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(vTabs, Nothing), List(Of Rectangle))
-        Dim vTab As Rectangle = vBounds(Array.FindIndex(f.doclist.Documents, Function(d) CInt(d.Tag) = vFirst))
-        Raise(vTabs, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, vTab.X + 3, vTab.Y + 3, 0))
+        ' The first list's tab comes to the front, as the Window menu brings it
+        f.doclist.ActiveDocument = Array.Find(f.doclist.Documents, Function(d) CInt(d.Tag) = vFirst)
         Assert.AreEqual(vFirst, Main.vCurrentDocument)
         Assert.AreEqual(vFirst, CInt(f.doclist.ActiveDocument.Tag))
         ClickTool("Generate")

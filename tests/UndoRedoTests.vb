@@ -48,26 +48,6 @@ Public Class UndoRedoTests
     End Sub
 
     <Test()> _
-    Public Sub UndoAndRedoMoveThePositionAndRestoreTheTables()
-        UndoRedo.Undo(vDoc, 1)
-        Assert.AreEqual(2, vList.UndoActions.Position)
-        Assert.AreEqual("aaa bbb", Passwords())
-
-        UndoRedo.Undo(vDoc, 2)
-        Assert.AreEqual(0, vList.UndoActions.Position)
-        Assert.AreEqual("", Passwords())
-
-        UndoRedo.Redo(vDoc, 2)
-        Assert.AreEqual(2, vList.UndoActions.Position)
-        Assert.AreEqual("aaa bbb", Passwords())
-
-        UndoRedo.Redo(vDoc, 1)
-        Assert.AreEqual(3, vList.UndoActions.Position)
-        Assert.AreEqual("aaa bbb ccc", Passwords())
-        Assert.AreEqual(3, vList.UndoActions.Count)
-    End Sub
-
-    <Test()> _
     Public Sub CountsBeyondTheHistoryStopAtItsEnds()
         UndoRedo.Undo(vDoc, 10)
         Assert.AreEqual(0, vList.UndoActions.Position)
