@@ -554,6 +554,7 @@ Partial Public Class frmMain
             .TableStyles(0).RowHeadersVisible = True
             .TableStyles(0).HeaderFont = espFont
             .TableStyles(0).AllowSorting = False
+            .AllowSorting = False
 
             Dim vTS1 As New System.Windows.Forms.DataGridTextBoxColumn
             With vTS1

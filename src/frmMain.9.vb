@@ -240,6 +240,10 @@ Partial Public Class frmMain
             With aDataGrid
                 ' With the grid unbound, the table can be changed in bulk without the grid
                 ' redrawing on each row.
+                ' Its rows are unselected first, while they exist, as .NET does on unbinding; Mono keeps them.
+                For i As Integer = 0 To CType(.DataSource, DataTable).DefaultView.Count - 1
+                    .UnSelect(i)
+                Next
                 .DataSource = Nothing
             End With
         Else

@@ -1,0 +1,62 @@
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>
+''' The list grid after rows go away, clicked as a user clicks it.
+''' </summary>
+<TestFixture()> _
+Public Class ListGridTests
+
+    ' A left click on the active list's grid: on row vRow's header, or else on its first cell.
+    Private Shared Sub ClickGrid(ByVal vRow As Integer, ByVal vHeader As Boolean)
+        Dim vGrid As DataGridEx = CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx)
+        Dim vWindow As IntPtr = vGrid.Handle ' the tests do not show the main window; a click needs the grid's
+        Dim vCell As Rectangle = vGrid.GetCellBounds(vRow, 0)
+        Dim vArgs As New MouseEventArgs(MouseButtons.Left, 1, If(vHeader, 2, vCell.X + 2), vCell.Y + 2, 0)
+        GetType(DataGrid).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(vGrid, New Object() {vArgs})
+    End Sub
+
+    ' Generates vCount records into the active list; they come selected.
+    Private Shared Sub Generate(ByVal vCount As Integer)
+        CType(Main.vfrmMain.tmMainToolbars.Tools("Quantity"), TextBoxTool).Text = CStr(vCount)
+        ClickTool("Generate")
+    End Sub
+
+    <Test()> _
+    Public Sub GenerateFewerRowsThenClickACell()
+        Dim vQuantity As TextBoxTool = CType(StartProgram().tmMainToolbars.Tools("Quantity"), TextBoxTool)
+        Dim vKept() As Object = {vQuantity.Text, Main.vSelectNewRecords}
+        Try
+            Main.vSelectNewRecords = True
+            ClickTool("New")
+            ClickTool("imOverwriteAll")
+            Generate(50)
+            Generate(5)
+            ClickGrid(1, False)
+            Assert.AreEqual(5, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+        Finally
+            vQuantity.Text = vKept(0)
+            Main.vSelectNewRecords = vKept(1)
+        End Try
+    End Sub
+
+    <Test()> _
+    Public Sub DeleteTheLastRowsThenClickARowHeader()
+        Dim vQuantity As TextBoxTool = CType(StartProgram().tmMainToolbars.Tools("Quantity"), TextBoxTool)
+        Dim vKept() As Object = {vQuantity.Text, Main.vSelectNewRecords}
+        Try
+            Main.vSelectNewRecords = True
+            ClickTool("New")
+            Generate(4)
+            ClickGrid(0, True)
+            ClickTool("eInvertSelection")
+            ClickTool("Delete")
+            ClickGrid(0, True)
+            Assert.AreEqual(1, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+            Assert.AreEqual(1, CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx).SelectedRowsCount)
+        Finally
+            vQuantity.Text = vKept(0)
+            Main.vSelectNewRecords = vKept(1)
+        End Try
+    End Sub
+
+End Class
