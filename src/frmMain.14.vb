@@ -236,15 +236,15 @@ Partial Public Class frmMain
             Case "hOrdering" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "OrderInfo.htm")
             Case "Contact and Support Information" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "ContactSupport.htm")
             Case "hAbout" : Main.vfrmAbout.ShowDialog()
-            Case "poReset" : pgvPasswordOptions.ResetSelectedProperty()
+            Case "poReset" : ResetSelectedProperty(pgvPasswordOptions)
             Case "poDescription" : pgvPasswordOptions.HelpVisible = CType(e.Tool, StateButtonTool).Checked
-            Case "cgReset" : pgvCharacterGroups.ResetSelectedProperty()
+            Case "cgReset" : ResetSelectedProperty(pgvCharacterGroups)
             Case "cgDescription" : pgvCharacterGroups.HelpVisible = CType(e.Tool, StateButtonTool).Checked
-            Case "dReset" : pgvDictionaries.ResetSelectedProperty()
+            Case "dReset" : ResetSelectedProperty(pgvDictionaries)
             Case "dDescription" : pgvDictionaries.HelpVisible = CType(e.Tool, StateButtonTool).Checked
-            Case "dbdReset" : pgvDBDictionaries.ResetSelectedProperty()
+            Case "dbdReset" : ResetSelectedProperty(pgvDBDictionaries)
             Case "dbdDescription" : pgvDBDictionaries.HelpVisible = CType(e.Tool, StateButtonTool).Checked
-            Case "pnReset" : pgvPronounceable.ResetSelectedProperty()
+            Case "pnReset" : ResetSelectedProperty(pgvPronounceable)
             Case "pnDescription" : pgvPronounceable.HelpVisible = CType(e.Tool, StateButtonTool).Checked
             Case Else
                 Select Case e.Tool.SharedProps.Tag

@@ -23,14 +23,17 @@ Partial Public Class frmMain
 
     'Password Options
     Private Sub UTMPasswordOptions_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMPasswordOptions.ToolClick
-        ' Tool 0 is the alphabetic toggle and tool 1 the categorized toggle. These indexes must
+        ' Tool 0 is the categorized toggle and tool 1 the alphabetic toggle. These indexes must
         ' match this toolbar's layout.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(0)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(1)
+        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(1)
+        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(0)
+        ' Runs before every tool key, including keys not handled below: under Mono a Refresh
+        ' collapses all items, so after Expand All it would undo the expansion.
+        pgvPasswordOptions.Refresh()
         Select Case e.Tool.Key
             Case "Categorized", "Alphabetic"
-                ' Stays in effect for the rest of this handler, so an error here or in Refresh
-                ' below is silently skipped.
+                ' Stays in effect for the rest of this handler, so an error here is silently
+                ' skipped.
                 On Error Resume Next
                 ' The two independent toggles combine into four sort modes: both checked,
                 ' alphabetic only, categorized only, or neither.
@@ -52,8 +55,6 @@ Partial Public Class frmMain
                     pgvPasswordOptions.CollapseAllGridItems()
                 End If
         End Select
-        ' Runs after every tool key, including keys not handled above.
-        pgvPasswordOptions.Refresh()
     End Sub
 
     'Mask Options
@@ -91,8 +92,9 @@ Partial Public Class frmMain
     Private Sub UTMCharacterGroups_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMCharacterGroups.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3, not 0 and 1 as on the password
         ' options toolbar.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(2)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(3)
+        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(3)
+        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(2)
+        pgvCharacterGroups.Refresh()
         Select Case e.Tool.Key
             Case "Open Character Group Preset"
                 ' An empty string is passed as the path argument.
@@ -117,14 +119,14 @@ Partial Public Class frmMain
                     pgvCharacterGroups.CollapseAllGridItems()
                 End If
         End Select
-        pgvCharacterGroups.Refresh()
     End Sub
 
     'File Dictionaries
     Private Sub UTMDictionaries_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMDictionaries.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(2)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(3)
+        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(3)
+        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(2)
+        pgvDictionaries.Refresh()
         Select Case e.Tool.Key
             Case "Open Dictionary Preset"
                 OpenDictionaryPreset("")
@@ -148,14 +150,14 @@ Partial Public Class frmMain
                     pgvDictionaries.CollapseAllGridItems()
                 End If
         End Select
-        pgvDictionaries.Refresh()
     End Sub
 
     'Database Dictionaries
     Private Sub UTMDBDictionaries_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMDBDictionaries.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(2)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(3)
+        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(3)
+        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(2)
+        pgvDBDictionaries.Refresh()
         Select Case e.Tool.Key
             Case "Open Dictionary Preset"
                 OpenDBDictionaryPreset("")
@@ -179,14 +181,14 @@ Partial Public Class frmMain
                     pgvDBDictionaries.CollapseAllGridItems()
                 End If
         End Select
-        pgvDBDictionaries.Refresh()
     End Sub
 
     'Pronounceable
     Private Sub UTMPronounceable_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMPronounceable.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(2)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(3)
+        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(3)
+        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(2)
+        pgvPronounceable.Refresh()
         Select Case e.Tool.Key
             Case "Open Pronounceable Options Preset"
                 OpenPronounceablePreset("")
@@ -210,7 +212,6 @@ Partial Public Class frmMain
                     pgvPronounceable.CollapseAllGridItems()
                 End If
         End Select
-        pgvPronounceable.Refresh()
     End Sub
 
 #End Region

@@ -62,6 +62,25 @@ Partial Public Class frmMain
         StatusBar.Update()
     End Sub
 
+    ''' <summary>
+    ''' Resets the grid's selected property to its default. Mono's grid resets no property shown as
+    ''' an expandable object (a range, a character group): it takes one whose text cannot be typed
+    ''' for read-only. Such a property is then reset here through its descriptor, as .NET's grid
+    ''' does; after .NET's own reset there is nothing left to reset.
+    ''' </summary>
+    Private Sub ResetSelectedProperty(ByVal vGrid As PropertyGrid)
+        Dim vItem As GridItem = vGrid.SelectedGridItem
+        vGrid.ResetSelectedProperty()
+        If vItem Is Nothing OrElse vItem.PropertyDescriptor Is Nothing Then Exit Sub
+        Dim vOwner As Object = If(vItem.Parent.GridItemType = GridItemType.Property, vItem.Parent.Value, vGrid.SelectedObject)
+        If vItem.PropertyDescriptor.IsReadOnly OrElse Not vItem.PropertyDescriptor.CanResetValue(vOwner) Then Exit Sub
+        vItem.PropertyDescriptor.ResetValue(vOwner)
+        vGrid.Invalidate(True)
+        ' Mono shows the selected row's new text only once the selection moves.
+        vGrid.SelectedGridItem = vItem.Parent
+        vGrid.SelectedGridItem = vItem
+    End Sub
+
     Public Sub DoOrder()
         OpenAddress("http://www.vendor.example/Products/PasswordGenerator/order.aspx")
     End Sub

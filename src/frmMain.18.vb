@@ -11,7 +11,7 @@ Partial Public Class frmMain
     ' passed over, as with the mask lists.
 
     Private Sub OpenGroupPreset(ByVal vPath As String)
-        Dim vPreset As Object = OpenPreset(vPath, "cgp", "Character Group Presets")
+        Dim vPreset As Object = OpenPreset(Of DPGEngine.CharacterGroupsOptions)(vPath, "cgp", "Character Group Presets")
         If vPreset Is Nothing Then Exit Sub
         vEngine.CharacterGroups = vPreset
         pgvCharacterGroups.SelectedObject = vEngine.CharacterGroups
@@ -22,7 +22,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub OpenDictionaryPreset(ByVal vPath As String)
-        Dim vPreset As Object = OpenPreset(vPath, "dyp", "Dictionary Presets")
+        Dim vPreset As Object = OpenPreset(Of DPGEngine.DictionariesOptions)(vPath, "dyp", "Dictionary Presets")
         If vPreset Is Nothing Then Exit Sub
         vEngine.Dictionaries = vPreset
         pgvDictionaries.SelectedObject = vEngine.Dictionaries
@@ -33,7 +33,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub OpenDBDictionaryPreset(ByVal vPath As String)
-        Dim vPreset As Object = OpenPreset(vPath, "dbdyp", "Data-Bound Dictionary Presets")
+        Dim vPreset As Object = OpenPreset(Of DPGEngine.DBDictionariesOptions)(vPath, "dbdyp", "Data-Bound Dictionary Presets")
         If vPreset Is Nothing Then Exit Sub
         vEngine.DBDictionaries = vPreset
         pgvDBDictionaries.SelectedObject = vEngine.DBDictionaries
@@ -44,7 +44,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub OpenPronounceablePreset(ByVal vPath As String)
-        Dim vPreset As Object = OpenPreset(vPath, "pnp", "Pronounceable Presets")
+        Dim vPreset As Object = OpenPreset(Of DPGEngine.Pronounceable)(vPath, "pnp", "Pronounceable Presets")
         If vPreset Is Nothing Then Exit Sub
         vEngine.PronounceableOptions = vPreset
         pgvPronounceable.SelectedObject = vEngine.PronounceableOptions
@@ -55,9 +55,10 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Reads a preset; Nothing when no file was chosen, the file is missing or cannot be read.
+    ''' Reads a preset; Nothing when no file was chosen, the file is missing or cannot be read
+    ''' as a preset of this kind.
     ''' </summary>
-    Private Function OpenPreset(ByVal vPath As String, ByVal vExt As String, ByVal vName As String) As Object
+    Private Function OpenPreset(Of T)(ByVal vPath As String, ByVal vExt As String, ByVal vName As String) As T
         If vPath = "" Then
             Dim PresetOpenDialog As New OpenFileDialog
             With PresetOpenDialog
@@ -76,7 +77,7 @@ Partial Public Class frmMain
         Dim vStream As Stream = Nothing
         Try
             vStream = New FileStream(vPath, FileMode.Open, FileAccess.Read)
-            Return New SoapFormatter().Deserialize(vStream)
+            Return DirectCast(New SoapFormatter().Deserialize(vStream), T)
         Catch ex As Exception
             MsgBox("The preset " & vPath & " cannot be read: " & ex.Message, MsgBoxStyle.Exclamation)
             Return Nothing

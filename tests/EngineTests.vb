@@ -233,4 +233,16 @@ Public Class EngineTests
         Assert.That(vErrors, [Is].EqualTo({Engine.EWSources.DBDictionaries}))
     End Sub
 
+    ' DoGenerate asks for the usernames after the passwords: a Stop during the passwords ends both.
+    <Test>
+    Public Sub AStopEndsTheUsernamesOfTheSameGenerationToo()
+        Dim vStop As Engine.PasswordGeneratedEventHandler = Sub(p, k) vEngine.StopGeneration()
+        AddHandler vEngine.PasswordGenerated, vStop
+        vEngine.Passwords(50)
+        Assert.That(vEngine.Usernames(50, "A").Length, [Is].EqualTo(1))
+        RemoveHandler vEngine.PasswordGenerated, vStop
+        vEngine.Passwords(50)
+        Assert.That(vEngine.Usernames(50, "A").Length, [Is].EqualTo(50))
+    End Sub
+
 End Class

@@ -149,12 +149,12 @@ Public Class ProgramTests
         vKey.Close()
     End Sub
 
-    Private Shared Function PresetFile(ByVal vName As String) As String
+    Friend Shared Function PresetFile(ByVal vName As String) As String
         Return IO.Path.Combine(IO.Path.Combine(Application.LocalUserAppDataPath, "Settings"), vName)
     End Function
 
     ' The files SavePresets writes; a missing one is kept as Nothing.
-    Private Shared Function KeepPresetFiles() As Dictionary(Of String, Byte())
+    Friend Shared Function KeepPresetFiles() As Dictionary(Of String, Byte())
         Dim vFiles As New Dictionary(Of String, Byte())
         For Each vName As String In New String() {"mask.pml", "umask.pml", "groups.cgp", "dictionaries.dyp", "dictionaries.dbdyp", "pronounceable.pnp"}
             If IO.File.Exists(PresetFile(vName)) Then vFiles(vName) = IO.File.ReadAllBytes(PresetFile(vName)) Else vFiles(vName) = Nothing
@@ -162,19 +162,19 @@ Public Class ProgramTests
         Return vFiles
     End Function
 
-    Private Shared Sub PutBackPresetFiles(ByVal vFiles As Dictionary(Of String, Byte()))
+    Friend Shared Sub PutBackPresetFiles(ByVal vFiles As Dictionary(Of String, Byte()))
         For Each vFile As KeyValuePair(Of String, Byte()) In vFiles
             If vFile.Value Is Nothing Then IO.File.Delete(PresetFile(vFile.Key)) Else IO.File.WriteAllBytes(PresetFile(vFile.Key), vFile.Value)
         Next
     End Sub
 
-    Private Shared Function EngineOptions() As Object()
+    Friend Shared Function EngineOptions() As Object()
         With Main.vEngine
             Return New Object() {.CharacterGroups, .Dictionaries, .DBDictionaries, .PronounceableOptions}
         End With
     End Function
 
-    Private Shared Sub PutBackEngineOptions(ByVal vOptions() As Object)
+    Friend Shared Sub PutBackEngineOptions(ByVal vOptions() As Object)
         With Main.vEngine
             .CharacterGroups = vOptions(0)
             .Dictionaries = vOptions(1)

@@ -15,7 +15,7 @@ Public Class ToolbarDockingTests
     ''' <summary>
     ''' The toolbar item (not in a menu) under vParent that shows the tool of this key.
     ''' </summary>
-    Private Shared Function ToolbarItem(ByVal vParent As Control, ByVal vKey As String) As ToolStripItem
+    Friend Shared Function ToolbarItem(ByVal vParent As Control, ByVal vKey As String) As ToolStripItem
         For Each vControl As Control In vParent.Controls
             If TypeOf vControl Is ToolStrip Then
                 For Each vItem As ToolStripItem In CType(vControl, ToolStrip).Items

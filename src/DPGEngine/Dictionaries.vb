@@ -38,7 +38,7 @@ Public Class Dictionary
         End Set
     End Property
 
-    <DisplayName("Minimum Word Length"), Description("Shorter words are left out.")>
+    <DisplayName("Minimum Word Length"), DefaultValue(1), Description("Shorter words are left out.")>
     Public Property MinLength As Integer
         Get
             Return vMinLength
@@ -49,7 +49,7 @@ Public Class Dictionary
         End Set
     End Property
 
-    <DisplayName("Maximum Word Length"), Description("Longer words are left out.")>
+    <DisplayName("Maximum Word Length"), DefaultValue(100), Description("Longer words are left out.")>
     Public Property MaxLength As Integer
         Get
             Return vMaxLength
@@ -60,10 +60,10 @@ Public Class Dictionary
         End Set
     End Property
 
-    <DisplayName("Description"), Description("A note about the dictionary.")>
+    <DisplayName("Description"), DefaultValue(""), Description("A note about the dictionary.")>
     Public Property Description As String = ""
 
-    <DisplayName("In Use"), Description("Whether masks take words from this dictionary.")>
+    <DisplayName("In Use"), DefaultValue(True), Description("Whether masks take words from this dictionary.")>
     Public Property InUse As Boolean = True
 
     ' The words of the file that fit the length range, at most MaxWords of them (trial limit).
@@ -126,6 +126,15 @@ Public Class DictionariesOptions
 
     <Category("Dictionaries"), DisplayName("Custom Dictionaries"), Description("Dictionaries of your own. Not available in Trial Version.")>
     Public Property CustomDictionaries As New CustomDictionariesCollection
+
+    ' An empty collection as at start, for the grid's Reset (see PasswordOptions).
+    Private Sub ResetCustomDictionaries()
+        CustomDictionaries = New CustomDictionariesCollection
+    End Sub
+
+    Private Function ShouldSerializeCustomDictionaries() As Boolean
+        Return CustomDictionaries.Count > 0
+    End Function
 
     ' Trial: only the Default dictionary gives words.
     Friend Function Words() As String()
@@ -198,5 +207,14 @@ Public Class DBDictionariesOptions
 
     <Category("Dictionaries"), DisplayName("Data-Bound Dictionaries"), Description("Dictionaries whose words come from a database query through ODBC.")>
     Public Property Dictionaries As New DBDictionariesCollection
+
+    ' An empty collection as at start, for the grid's Reset (see PasswordOptions).
+    Private Sub ResetDictionaries()
+        Dictionaries = New DBDictionariesCollection
+    End Sub
+
+    Private Function ShouldSerializeDictionaries() As Boolean
+        Return Dictionaries.Count > 0
+    End Function
 
 End Class

@@ -103,7 +103,8 @@ Partial Public Class Engine
     ' The loop all four calls share. vPrepare checks the options and returns the function that
     ' makes one string.
     Private Function Generate(ByVal vQuantity As Integer, ByVal vWhat As String, ByVal vUsernames As Boolean, ByVal vSource As EWSources, ByVal vPrepare As Func(Of Func(Of String))) As String()
-        vStop = False
+        ' Usernames follow the passwords of the same generation, so a Stop ends them too.
+        If Not vUsernames Then vStop = False
         vRandom = New Random(If(Options.RandomSeed = 0, vSeeds.Next(), Options.RandomSeed))
         vQuantity = Math.Max(0, Math.Min(vQuantity, TrialLimits.MaxQuantity))
         Dim vResult As New List(Of String)

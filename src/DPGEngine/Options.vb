@@ -36,13 +36,23 @@ Public Class PasswordOptions
     <Category("Size"), DisplayName("Length"), Description("The minimum and maximum length of a password.")>
     Public Property PasswordLength As New LengthRange(8, 8)
 
-    <Category("Characters"), DisplayName("Character Type Approximation"),
+    <Category("Characters"), DisplayName("Character Type Approximation"), DefaultValue(GetType(CharacterTypeApproximationValues), "AllAbsolutely"),
      Description("None draws each character on its own; AllAbsolutely puts every character group in use in each password at least once.")>
     Public Property CharacterTypeApproximation As CharacterTypeApproximationValues = CharacterTypeApproximationValues.AllAbsolutely
 
-    <Category("Characters"), DisplayName("Group Order"),
+    <Category("Characters"), DisplayName("Group Order"), DefaultValue("(luns)"),
      Description("The order of the character groups: l lowercase, u uppercase, n numbers, s special. Groups in parentheses are mixed at random; the others come in runs in the given order.")>
     Public Property GroupOrder As String = "(luns)"
+
+    ' Reset and ShouldSerialize give the grid's Reset the defaults an attribute cannot hold: the
+    ' values the program sets at start (frmMain.Initialize).
+    Private Sub ResetPasswordLength()
+        PasswordLength = New LengthRange(8, 8)
+    End Sub
+
+    Private Function ShouldSerializePasswordLength() As Boolean
+        Return PasswordLength.Min <> 8 OrElse PasswordLength.Max <> 8
+    End Function
 
 End Class
 
@@ -52,7 +62,7 @@ Public Class CharacterGroup
     <DisplayName("Name"), Description("The name of the group.")>
     Public Property Name As String = ""
 
-    <DisplayName("Characters"), Description("The characters of the group. Empty means the standard set of the group (not for custom groups).")>
+    <DisplayName("Characters"), DefaultValue(""), Description("The characters of the group. Empty means the standard set of the group (not for custom groups).")>
     Public Property Characters As String = ""
 
     <DisplayName("Density"), Description("How often the group's characters are drawn, relative to the other groups. 0 means the group is not used.")>
@@ -95,6 +105,51 @@ Public Class CharacterGroupsOptions
     <Category("Custom"), DisplayName("Custom Groups"), Description("Groups of your own characters, used in Password mode. In Trial Version only the characters of 'trial'.")>
     Public Property CustomGroups As New CustomGroupsCollection
 
+    ' The groups as the program sets them at start, for the grid's Reset (see PasswordOptions).
+    Private Sub ResetLowerCase()
+        LowerCase = New CharacterGroup With {.Name = "LowerCase", .Density = 10}
+    End Sub
+
+    Private Function ShouldSerializeLowerCase() As Boolean
+        Return Changed(LowerCase, "LowerCase", 10)
+    End Function
+
+    Private Sub ResetUpperCase()
+        UpperCase = New CharacterGroup With {.Name = "UpperCase", .Density = 10}
+    End Sub
+
+    Private Function ShouldSerializeUpperCase() As Boolean
+        Return Changed(UpperCase, "UpperCase", 10)
+    End Function
+
+    Private Sub ResetNumbers()
+        Numbers = New CharacterGroup With {.Name = "Numbers", .Density = 6}
+    End Sub
+
+    Private Function ShouldSerializeNumbers() As Boolean
+        Return Changed(Numbers, "Numbers", 6)
+    End Function
+
+    Private Sub ResetSpecial()
+        Special = New CharacterGroup With {.Name = "Special", .Density = 0}
+    End Sub
+
+    Private Function ShouldSerializeSpecial() As Boolean
+        Return Changed(Special, "Special", 0)
+    End Function
+
+    Private Sub ResetCustomGroups()
+        CustomGroups = New CustomGroupsCollection
+    End Sub
+
+    Private Function ShouldSerializeCustomGroups() As Boolean
+        Return CustomGroups.Count > 0
+    End Function
+
+    Private Shared Function Changed(ByVal vGroup As CharacterGroup, ByVal vName As String, ByVal vDensity As Integer) As Boolean
+        Return vGroup.Name <> vName OrElse vGroup.Characters <> "" OrElse vGroup.Density <> vDensity
+    End Function
+
 End Class
 
 <Serializable()>
@@ -109,26 +164,35 @@ Public Class Pronounceable
     <Category("Size"), DisplayName("Length"), Description("The minimum and maximum length of a password. In Trial Version at most 8.")>
     Public Property Length As New LengthRange(6, 8)
 
-    <Category("Letters"), DisplayName("Consonants"), Description("The consonants letters are taken from. In Trial Version: bcd.")>
+    <Category("Letters"), DisplayName("Consonants"), DefaultValue("bcdfghjklmnpqrstvwxz"), Description("The consonants letters are taken from. In Trial Version: bcd.")>
     Public Property Consonants As String = "bcdfghjklmnpqrstvwxz"
 
-    <Category("Letters"), DisplayName("Vowels"), Description("The vowels letters are taken from. In Trial Version: ae.")>
+    <Category("Letters"), DisplayName("Vowels"), DefaultValue("aeiouy"), Description("The vowels letters are taken from. In Trial Version: ae.")>
     Public Property Vowels As String = "aeiouy"
 
-    <Category("Letters"), DisplayName("Double Consonants"), Description("Consonants that may come doubled after a vowel. In Trial Version: lm.")>
+    <Category("Letters"), DisplayName("Double Consonants"), DefaultValue("clmnpst"), Description("Consonants that may come doubled after a vowel. In Trial Version: lm.")>
     Public Property DoubleConsonants As String = "clmnpst"
 
-    <Category("Digits"), DisplayName("Numbers"), Description("The digits numbers are taken from. In Trial Version: 0123.")>
+    <Category("Digits"), DisplayName("Numbers"), DefaultValue("0123456789"), Description("The digits numbers are taken from. In Trial Version: 0123.")>
     Public Property Numbers As String = "0123456789"
 
-    <Category("Digits"), DisplayName("Numbers Count"), Description("How many digits each password has. In Trial Version at most 1.")>
+    <Category("Digits"), DisplayName("Numbers Count"), DefaultValue(2), Description("How many digits each password has. In Trial Version at most 1.")>
     Public Property NumbersCount As Integer = 2
 
-    <Category("Digits"), DisplayName("Numbers Position"), Description("Where the digits go: mixed among the letters, at the start or at the end.")>
+    <Category("Digits"), DisplayName("Numbers Position"), DefaultValue(GetType(eNumbersPosition), "Mix"), Description("Where the digits go: mixed among the letters, at the start or at the end.")>
     Public Property NumbersPosition As eNumbersPosition = eNumbersPosition.Mix
 
-    <Category("Letters"), DisplayName("Letter Case Mask"), Description("The case of the letters by position: A upper case, a lower case. Letters past the mask are lower case.")>
+    <Category("Letters"), DisplayName("Letter Case Mask"), DefaultValue("A"), Description("The case of the letters by position: A upper case, a lower case. Letters past the mask are lower case.")>
     Public Property LetterCaseMask As String = "A"
+
+    ' The length as at start, for the grid's Reset (see PasswordOptions).
+    Private Sub ResetLength()
+        Length = New LengthRange(6, 8)
+    End Sub
+
+    Private Function ShouldSerializeLength() As Boolean
+        Return Length.Min <> 6 OrElse Length.Max <> 8
+    End Function
 
 End Class
 

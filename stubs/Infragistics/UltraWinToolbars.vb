@@ -739,6 +739,7 @@ Namespace Infragistics.Win.UltraWinToolbars
             cms.Items.Add(New ToolStripMenuItem)   ' replaced by the tools when it opens
             AddHandler cms.Opening, Sub(s, e) OpenPopup(Tools(popupMenuToolKey), cms)
             control.ContextMenuStrip = cms
+            control.ContextMenu = Nothing   ' a menu of the control's own (Mono's PropertyGrid has one) hides this one
         End Sub
 
         ' The layout: per toolbar its key, visibility, docked position, row and column; then per
