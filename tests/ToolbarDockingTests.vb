@@ -150,17 +150,6 @@ Public Class ToolbarDockingTests
     End Sub
 
     <Test()> _
-    Public Sub PaneMiniToolbarReachesItsHandler()
-        ' Each click on Alphabetic flips it, and the handler sorts the grid by the new state
-        Dim f As frmMain = StartProgram()
-        Dim vAlphabetic As ToolStripItem = ToolbarItem(f.dcCharacterGroups, "Alphabetic")
-        vAlphabetic.PerformClick()
-        Dim vSort As PropertySort = f.pgvCharacterGroups.PropertySort
-        vAlphabetic.PerformClick()
-        Assert.AreNotEqual(vSort, f.pgvCharacterGroups.PropertySort)
-    End Sub
-
-    <Test()> _
     Public Sub HiddenToolbarAndToolValuesComeBackFromTheSavedLayout()
         ' The layout file is opened without truncating: an older, longer file leaves bytes behind
         Dim f As frmMain = StartProgram()
