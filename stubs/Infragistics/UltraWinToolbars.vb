@@ -673,6 +673,29 @@ Namespace Infragistics.Win.UltraWinToolbars
         End Function
     End Class
 
+    ' Mono's strips take a mnemonic without Alt too (a typed letter fired a tool); here, as in
+    ' the library, only with Alt.
+    Friend Class Bar : Inherits ToolStrip
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Protected Overrides Function ProcessMnemonic(charCode As Char) As Boolean
+            Return (ModifierKeys And Keys.Alt) = Keys.Alt AndAlso MyBase.ProcessMnemonic(charCode)
+        End Function
+    End Class
+
+    ' The menu bar opens a menu only from the manager's PreFilterMessage, whatever has the focus.
+    Friend Class MenuBar : Inherits MenuStrip
+        Protected Overrides Function ProcessMnemonic(charCode As Char) As Boolean
+            Return False
+        End Function
+
+        Friend Function OpenMenu(charCode As Char) As Boolean
+            Return MyBase.ProcessMnemonic(charCode)
+        End Function
+    End Class
+
     Public Class UltraToolbarsManager : Inherits Component
         Implements ISupportInitialize, IMessageFilter
         Private mContainer As System.Windows.Forms.Control
@@ -813,7 +836,7 @@ Namespace Infragistics.Win.UltraWinToolbars
                 Next
             Next
             For Each tb As UltraToolbar In Toolbars
-                Dim s As ToolStrip = If(tb.IsMainMenuBar, New MenuStrip(), New ToolStrip())
+                Dim s As ToolStrip = If(tb.IsMainMenuBar, New MenuBar(), New Bar())
                 s.Dock = DockStyle.None
                 s.AutoSize = False
                 s.GripStyle = ToolStripGripStyle.Hidden
@@ -986,6 +1009,12 @@ Namespace Infragistics.Win.UltraWinToolbars
             If m.HWnd = IntPtr.Zero AndAlso Form.ActiveForm Is Nothing Then target = mContainer
             If mContainer Is Nothing OrElse target Is Nothing OrElse target.FindForm() IsNot mContainer.FindForm() Then Return False
             Dim keyData As Integer = CInt(m.WParam.ToInt64() And &HFFFF) Or CInt(Control.ModifierKeys)
+            ' Alt and a letter of the menu bar open its menu, before a toolbar button of that letter.
+            If keyData >= (Keys.Alt Or Keys.A) AndAlso keyData <= (Keys.Alt Or Keys.Z) Then
+                For Each tb As UltraToolbar In Toolbars
+                    If TypeOf tb.mStrip Is MenuBar AndAlso tb.mStrip.Visible AndAlso CType(tb.mStrip, MenuBar).OpenMenu(ChrW(keyData And &HFF)) Then Return True
+                Next
+            End If
             Dim t As ToolBase = Tools.mList.Find(Function(x) x.SharedProps.Shortcut <> Shortcut.None AndAlso CInt(x.SharedProps.Shortcut) = keyData AndAlso x.SharedProps.Enabled)
             If t Is Nothing Then Return False
             PerformToolClick(t)

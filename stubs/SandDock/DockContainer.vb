@@ -1,8 +1,10 @@
 ' Stand-in for the SandDock docking library (TD.SandDock, not available here): the containers.
 ' A DockContainer sits at an edge of the form and shows the groups of its LayoutSystem, each as a
 ' caption over the pane in front and a tab per open pane; with every pane closed it shrinks to
-' nothing. The DocumentContainer fills the rest of the form and shows its documents as tabs with a
-' close button.
+' nothing; with every open pane auto-hidden (Collapsible) it is a strip of their tabs, and a click on
+' one shows that pane over the form until the focus leaves it. The DocumentContainer fills the rest
+' of the form and shows its documents as tabs with a close button; once a split mode is set, each
+' document is a group of its own beside the others.
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports TD.SandDock.Rendering
@@ -16,6 +18,9 @@ Namespace TD.SandDock
         Private mManager As SandDockManager
         ' The last non-zero width and height, to show the container with again.
         Private mExtent As Size
+        ' Auto-hidden: the strip's thickness, and the pane shown from it.
+        Private Const StripSize As Integer = 22
+        Private mShown As DockControl
 
         Public Property Guid As System.Guid
 
@@ -53,9 +58,15 @@ Namespace TD.SandDock
             Return vGroups
         End Function
 
+        Private Function AutoHidden() As Boolean
+            Dim vOpen As IEnumerable(Of DockControl) = Groups().SelectMany(Function(g) g.Panes).Where(Function(p) p.IsOpen)
+            Return vOpen.Any() AndAlso vOpen.All(Function(p) p.Collapsible)
+        End Function
+
         ' Puts every open pane into its group, takes closed ones out, and hides empty groups.
         Friend Overridable Sub Rebuild()
             Dim vAnyOpen As Boolean = False
+            Dim vHidden As Boolean = AutoHidden()
             SuspendLayout()
             For Each vGroup As ControlLayoutSystem In Groups()
                 Dim vOpen As New List(Of DockControl)
@@ -71,25 +82,105 @@ Namespace TD.SandDock
                 Else
                     vAnyOpen = True
                     If Not vOpen.Contains(vGroup.SelectedControl) Then vGroup.SelectedControl = vOpen(0)
-                    If vGroup.Group Is Nothing Then vGroup.Group = New PaneGroup(TypeOf Me Is DocumentContainer)
+                    If vGroup.Group Is Nothing Then
+                        vGroup.Group = New PaneGroup(TypeOf Me Is DocumentContainer)
+                        AddHandler vGroup.Group.Leave, AddressOf ShownLeft
+                    End If
                     vGroup.Group.ShowPanes(vOpen, vGroup.SelectedControl)
-                    If vGroup.Group.Parent IsNot Me Then Controls.Add(vGroup.Group)
+                    If vHidden Then
+                        ' Auto-hidden: only the group of the pane shown from the strip, on the form.
+                        vGroup.Group.Parent = If(vOpen.Contains(mShown), Parent, Nothing)
+                    ElseIf vGroup.Group.Parent IsNot Me Then
+                        Controls.Add(vGroup.Group)
+                    End If
                 End If
             Next
             ' An edge container without an open pane shrinks away.
             Select Case Dock
                 Case DockStyle.Left, DockStyle.Right
-                    Width = If(vAnyOpen, mExtent.Width, 0)
+                    Width = If(vAnyOpen, If(vHidden, StripSize, mExtent.Width), 0)
                     Visible = vAnyOpen
                 Case DockStyle.Top, DockStyle.Bottom
-                    Height = If(vAnyOpen, mExtent.Height, 0)
+                    Height = If(vAnyOpen, If(vHidden, StripSize, mExtent.Height), 0)
                     Visible = vAnyOpen
             End Select
+            ' The shown pane lies beside the strip, over what is next to it.
+            If vHidden AndAlso mShown IsNot Nothing AndAlso mShown.IsOpen Then
+                Select Case Dock
+                    Case DockStyle.Left : mShown.Home.Group.SetBounds(Right, Top, mExtent.Width, Height)
+                    Case DockStyle.Right : mShown.Home.Group.SetBounds(Left - mExtent.Width, Top, mExtent.Width, Height)
+                    Case DockStyle.Top : mShown.Home.Group.SetBounds(Left, Bottom, Width, mExtent.Height)
+                    Case DockStyle.Bottom : mShown.Home.Group.SetBounds(Left, Top - mExtent.Height, Width, mExtent.Height)
+                End Select
+                mShown.Home.Group.BringToFront()
+            End If
+            Invalidate()
             ResumeLayout(True)
+        End Sub
+
+        ' The strip's tabs, one per open pane, along the edge.
+        Private Function StripTabs() As Dictionary(Of DockControl, Rectangle)
+            Dim vTabs As New Dictionary(Of DockControl, Rectangle)
+            Dim vPos As Integer = 2
+            For Each vPane As DockControl In Groups().SelectMany(Function(g) g.Panes).Where(Function(p) p.IsOpen)
+                Dim w As Integer = TextRenderer.MeasureText(vPane.TabText, Font).Width + 12
+                vTabs.Add(vPane, If(Dock = DockStyle.Left OrElse Dock = DockStyle.Right, New Rectangle(2, vPos, StripSize - 4, w), New Rectangle(vPos, 2, w, StripSize - 4)))
+                vPos += w + 2
+            Next
+            Return vTabs
+        End Function
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If Not AutoHidden() Then Return
+            Dim vFormat As New StringFormat()
+            vFormat.Alignment = StringAlignment.Center
+            vFormat.LineAlignment = StringAlignment.Center
+            For Each vTab As KeyValuePair(Of DockControl, Rectangle) In StripTabs()
+                Dim r As Rectangle = vTab.Value
+                e.Graphics.FillRectangle(If(vTab.Key Is mShown, SystemBrushes.Window, SystemBrushes.Control), r)
+                e.Graphics.DrawRectangle(SystemPens.ControlDark, r)
+                ' An upright tab reads from top to bottom.
+                If r.Height > r.Width Then
+                    e.Graphics.TranslateTransform(r.Right, r.Top)
+                    e.Graphics.RotateTransform(90)
+                    r = New Rectangle(0, 0, r.Height, r.Width)
+                End If
+                e.Graphics.DrawString(vTab.Key.TabText, Font, SystemBrushes.ControlText, r, vFormat)
+                e.Graphics.ResetTransform()
+            Next
+        End Sub
+
+        ' A click on a tab of the strip shows that pane and puts the focus in it (on the strip if
+        ' nothing in the pane takes it); a pane shown before goes back as the focus leaves it.
+        Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+            MyBase.OnMouseDown(e)
+            If Not AutoHidden() Then Return
+            For Each vTab As KeyValuePair(Of DockControl, Rectangle) In StripTabs()
+                If vTab.Value.Contains(e.Location) Then
+                    [Select]()
+                    mShown = vTab.Key
+                    vTab.Key.Activate()
+                    vTab.Key.Home.Group.SelectNextControl(Nothing, True, True, True, False)
+                    Exit For
+                End If
+            Next
+        End Sub
+
+        Private Sub ShownLeft(ByVal sender As Object, ByVal e As EventArgs)
+            If mShown Is Nothing OrElse mShown.Home.Group.Contains(FindForm().ActiveControl) Then Return
+            mShown = Nothing
+            Rebuild()
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            MyBase.OnLeave(e)
+            ShownLeft(Me, e)
         End Sub
 
         Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
             MyBase.OnSizeChanged(e)
+            If AutoHidden() Then Return
             If Width > 0 Then mExtent.Width = Width
             If Height > 0 Then mExtent.Height = Height
         End Sub
@@ -182,8 +273,18 @@ Namespace TD.SandDock
             BackColor = SystemColors.AppWorkspace
         End Sub
 
+        ' Split: a group of its own for each document, in tab order.
+        Private ReadOnly mViews As New Dictionary(Of DockControl, ControlLayoutSystem)
+
         Friend Overrides Function Groups() As List(Of ControlLayoutSystem)
-            Return New List(Of ControlLayoutSystem)(New ControlLayoutSystem() {mDocuments})
+            If LayoutSystem Is Nothing OrElse Not LayoutSystem.Split Then Return New List(Of ControlLayoutSystem)(New ControlLayoutSystem() {mDocuments})
+            For Each vDocument As DockControl In mDocuments.Panes
+                If Not mViews.ContainsKey(vDocument) Then
+                    mViews.Add(vDocument, New ControlLayoutSystem(250, 400, New DockControl() {}, vDocument) With {.Container = Me})
+                    mViews(vDocument).Panes.Add(vDocument)
+                End If
+            Next
+            Return mDocuments.Panes.Select(Function(d) mViews(d)).ToList()
         End Function
 
         Public Property Renderer As RendererBase
@@ -218,6 +319,7 @@ Namespace TD.SandDock
             Dim i As Integer = mDocuments.Panes.IndexOf(dc)
             If i < 0 Then Return
             mDocuments.Panes.RemoveAt(i)
+            mViews.Remove(dc)
             dc.Home = Nothing
             If dc.Parent IsNot Nothing Then dc.Parent.Controls.Remove(dc)
             If mDocuments.SelectedControl Is dc AndAlso mDocuments.Panes.Count > 0 Then
@@ -227,6 +329,10 @@ Namespace TD.SandDock
         End Sub
 
         Friend Overrides Sub Rebuild()
+            ' Groups no longer shown (the tab group once split, the group of a closed document) leave.
+            For Each vOld As PaneGroup In Controls.OfType(Of PaneGroup)().Except(Groups().Select(Function(g) g.Group)).ToArray()
+                Controls.Remove(vOld)
+            Next
             MyBase.Rebuild()
             Dim vActive As DockControl = Nothing
             If mDocuments.Panes.Count > 0 Then vActive = mDocuments.SelectedControl
@@ -324,7 +430,7 @@ Namespace TD.SandDock
                     Dim vPane As DockControl = mPanes(i)
                     Dim r As Rectangle = vBounds(i)
                     If vPane Is mSelected Then
-                        g.FillRectangle(SystemBrushes.Window, r)
+                        g.FillRectangle(If(TypeOf Parent Is DocumentContainer AndAlso vPane IsNot CType(Parent, DocumentContainer).ActiveDocument, SystemBrushes.Control, SystemBrushes.Window), r)
                         g.DrawRectangle(SystemPens.ControlDark, r)
                     Else
                         g.DrawLine(SystemPens.ControlDark, r.Right, r.Top + 3, r.Right, r.Bottom - 3)
@@ -352,6 +458,7 @@ Namespace TD.SandDock
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             If mDocuments AndAlso CloseBounds().Contains(e.Location) Then
+                mSelected.Activate()
                 CType(Parent, DocumentContainer).CloseActiveDocument()
                 Return
             End If

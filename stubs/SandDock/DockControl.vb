@@ -11,6 +11,7 @@ Namespace TD.SandDock
 
         Private mTabText As String = ""
         Private mTabImage As Image
+        Private mCollapsible As Boolean
         ' The group the pane belongs to, and whether it is shown there.
         Friend Home As ControlLayoutSystem
         Friend IsOpen As Boolean = True
@@ -49,7 +50,17 @@ Namespace TD.SandDock
             End Set
         End Property
 
-        Public Property Collapsible As Boolean
+        ' Auto-hidden: with every open pane of its container so, the container shows them as tabs
+        ' on a strip at its edge (Auto Hide All).
+        Public Property Collapsible() As Boolean
+            Get
+                Return mCollapsible
+            End Get
+            Set(ByVal value As Boolean)
+                mCollapsible = value
+                Changed()
+            End Set
+        End Property
 
         Public Sub Open()
             If IsOpen Then Return
@@ -70,6 +81,12 @@ Namespace TD.SandDock
             If Not IsOpen Then Return
             If Home IsNot Nothing Then Home.SelectedControl = Me
             Changed()
+        End Sub
+
+        ' A click into a document shown beside others (split layout) makes it the active one.
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            MyBase.OnEnter(e)
+            If Home IsNot Nothing AndAlso Home.SelectedControl IsNot Me Then Activate()
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)

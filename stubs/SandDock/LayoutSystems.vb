@@ -40,6 +40,8 @@ Namespace TD.SandDock
 
         Friend ReadOnly Children As New List(Of LayoutSystemBase)
         Friend Container As DockContainer
+        ' Set once the program sets a split mode: a document container then splits its documents.
+        Friend Split As Boolean
         Private mSplitMode As Orientation = Orientation.Horizontal
 
         Public Sub New(ByVal w As Integer, ByVal h As Integer)
@@ -58,7 +60,11 @@ Namespace TD.SandDock
             End Get
             Set(ByVal value As Orientation)
                 mSplitMode = value
-                If Container IsNot Nothing Then Container.PerformLayout()
+                Split = True
+                If Container IsNot Nothing Then
+                    Container.Rebuild()
+                    Container.PerformLayout()
+                End If
             End Set
         End Property
     End Class
