@@ -219,8 +219,8 @@ Partial Public Class frmMain
             Case "wVerticalLayout" : doclist.LayoutSystem.SplitMode = Windows.Forms.Orientation.Vertical
             Case "wCloseAllDocuments" : CloseAllDocuments(False)
             Case "hContents" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm")
-            Case "hIndex" : Help.ShowHelpIndex(Me, Application.StartupPath & "\pg2005.chm")
-            Case "hSearch" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Find)
+            Case "hIndex" : OpenHelp(HelpNavigator.Index)
+            Case "hSearch" : OpenHelp(HelpNavigator.Find)
             Case "Buy Password Generator 2005"
                 DoOrder()
             Case "Tip of the Day"
@@ -233,8 +233,8 @@ Partial Public Class frmMain
             Case "hBugReport" : OpenAddress("mailto:bugs@vendor.example?Subject=Password Generator 2005 Bug Report")
             Case "hComment" : OpenAddress("mailto:suggestions@vendor.example?Subject=Password Generator 2005 User Comment")
             Case "hSuggestion" : OpenAddress("mailto:suggestions@vendor.example?Subject=Password Generator 2005 Suggestion")
-            Case "hOrdering" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "OrderInfo.htm")
-            Case "Contact and Support Information" : Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", HelpNavigator.Topic, "ContactSupport.htm")
+            Case "hOrdering" : OpenHelp(HelpNavigator.Topic, "OrderInfo.htm")
+            Case "Contact and Support Information" : OpenHelp(HelpNavigator.Topic, "ContactSupport.htm")
             Case "hAbout" : Main.vfrmAbout.ShowDialog()
             Case "poReset" : pgvPasswordOptions.ResetSelectedProperty()
             Case "poDescription" : pgvPasswordOptions.HelpVisible = CType(e.Tool, StateButtonTool).Checked

@@ -39,6 +39,19 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Opens the help at a navigator (Index, Find) or a topic's page. Mono 6.8's ShowHelp
+    ''' overloads with a navigator do nothing; only ShowHelp(parent, url) starts the viewer, so on
+    ''' Unix the help opens there (its own Index and Search serve), at the page as xchm takes it.
+    ''' </summary>
+    Friend Sub OpenHelp(ByVal vNavigator As HelpNavigator, Optional ByVal vTopic As String = Nothing)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Help.ShowHelp(Me, "file:" & Application.StartupPath & "\pg2005.chm#xchm:/" & vTopic)
+        Else
+            Help.ShowHelp(Me, Application.StartupPath & "\pg2005.chm", vNavigator, vTopic)
+        End If
+    End Sub
+
     Public Sub CheckForUpdates()
         Dim vDownloadPage As String = ""
         Try

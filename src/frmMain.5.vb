@@ -326,6 +326,8 @@ Partial Public Class frmMain
             CloseCurrentDocument()
         Else
             DoOpen(vCmdLn)
+            ' A list that cannot be read leaves none: the start goes on as with no file given.
+            If vPasswordLists.Count = 0 Then NewDocument() : CloseCurrentDocument()
         End If
 
         ShowCombinations()

@@ -371,9 +371,9 @@ Partial Public Class frmMain
         If UBound(arrKey) >= 0 Then
             'Read MRUs.
             For intX = 0 To UBound(arrKey)
-                ' Values are read in reverse name order, so for value names a, b, c the menu lists
-                ' the values of c, b, a.
-                vMRUs(intX) = CStr(MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValue(arrKey(UBound(arrKey) - intX)))
+                ' Values are read by name from the last, "n", down to "1", so the newest comes
+                ' first (GetValueNames keeps no order under Mono).
+                vMRUs(intX) = CStr(MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValue(CStr(UBound(arrKey) + 1 - intX)))
             Next intX
         End If
         'Add MRUs to menu.

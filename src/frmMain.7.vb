@@ -16,12 +16,13 @@ Partial Public Class frmMain
         Dim arr As String() = vMRUs
         If vMRUs IsNot Nothing Then
             If Not ItemExists(vMRUs, Path) Then
+                Array.Reverse(arr)   ' oldest first, as in the other branch (arr is vMRUs here)
                 ' When the list already holds vMRUsCount entries, the oldest (index 0) is dropped
                 ' and the rest shift down one. With vMRUsCount = 5 and a,b,c,d,e, the list becomes
                 ' b,c,d,e plus the new path.
                 If UBound(vMRUs) + 1 >= vMRUsCount Then
                     ReDim Preserve arr(vMRUsCount - 2)
-                    Array.Copy(vMRUs, 1, arr, 0, UBound(vMRUs))
+                    Array.Copy(vMRUs, UBound(vMRUs) + 2 - vMRUsCount, arr, 0, vMRUsCount - 1)   ' the newest, also under a lowered count
                     ReDim Preserve arr(vMRUsCount - 1)
                 Else
                     ReDim Preserve arr(mru + 1)

@@ -168,4 +168,31 @@ Public Class PrintExportTests
         Assert.AreEqual(New String() {"Password,Username", "pass0,user0", "pass1,user1", "pass2,user2"}, vCells.ToArray())
     End Sub
 
+    <Test()> _
+    Public Sub PageSetupOpenedTwiceKeepsTheMargins()
+        ' File > Page Setup in a culture of millimetres, cancelled each time by the timer as a user would
+        StartProgram()
+        ClickTool("New")
+        ClickTool("Generate")
+        Dim vKept As Margins = CType(Main.vPrintDocument.DefaultPageSettings.Margins.Clone(), Margins)
+        Dim vCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim vTimer As New Timer With {.Interval = 500}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                        If vDialog.Modal Then vDialog.Close()
+                                    Next
+                                End Sub
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            vTimer.Start()
+            ClickTool("fPageSetup")
+            ClickTool("fPageSetup")
+            Assert.AreEqual(vKept, Main.vPrintDocument.DefaultPageSettings.Margins)
+        Finally
+            vTimer.Dispose()
+            Threading.Thread.CurrentThread.CurrentCulture = vCulture
+            Main.vPrintDocument.DefaultPageSettings.Margins = vKept
+        End Try
+    End Sub
+
 End Class

@@ -121,6 +121,91 @@ Public Class ProgramTests
         End Try
     End Sub
 
+    <Test()> _
+    Public Sub RecentFilesShowTheNewestFirstUpToTheSetNumber()
+        ' Lists opened one after another as File > Open does; before the seventh, Tools > Options
+        ' lowers the number of recent files from 5 to 2.
+        Dim vForm As frmMain = StartProgram()
+        Dim vMenu As PopupMenuTool = CType(vForm.tmMainToolbars.Tools("Recent Files"), PopupMenuTool)
+        Dim vKey As String = Replace(frmOptions.SettingsKey, "Misc\\", "MRUS")   ' the program's key (it holds the program's version)
+        Dim vKept As Dictionary(Of String, Object) = KeepValues(vKey)
+        Dim vKeptCount As Integer = Main.vMRUsCount
+        ' The number of each list the menu shows, from the top
+        Dim vShown As Func(Of String) = Function()
+                                            Dim vNumbers As String = ""
+                                            For Each vTool As ToolBase In vMenu.Tools
+                                                vNumbers &= Right(IO.Path.GetFileNameWithoutExtension(vTool.SharedProps.Caption), 1)
+                                            Next
+                                            Return vNumbers
+                                        End Function
+        ' Empty lists: the grid of a window never shown has no rows to select under Mono
+        Dim vList As New DataTable("MainTable")
+        vList.Columns.Add("Password")
+        vList.Columns.Add("Username")
+        ' An error in the program's open shows as a message; the timer closes it, as the user would.
+        Dim vTimer As New Timer With {.Interval = 200}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                        If vDialog.Modal Then vDialog.Close()
+                                    Next
+                                End Sub
+        vTimer.Start()
+        Try
+            For i As Integer = 1 To 7
+                Dim vPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "pg2005-recent-" & i & ".pwl")
+                vList.WriteXml(vPath, XmlWriteMode.WriteSchema)
+                Main.vMRUsCount = If(i < 7, 5, 2)
+                vForm.DoOpen(vPath)
+                IO.File.Delete(vPath)
+                If i = 6 Then Assert.AreEqual("65432", vShown())
+            Next
+            Assert.AreEqual("76", vShown())
+        Finally
+            vTimer.Dispose()
+            Main.vMRUsCount = vKeptCount
+            PutBackValues(vKey, vKept)
+            RunPrivate("MRUs")
+        End Try
+    End Sub
+
+    ' Mono's own: sets the command line the process was started with, which Command() reads.
+    Private Declare Function mono_runtime_set_main_args Lib "__Internal" (ByVal vCount As Integer, ByVal vArgs() As String) As Integer
+
+    <Test()> _
+    Public Sub AListOnTheCommandLineThatCannotBeReadShowsAMessageAndTheStartGoesOn()
+        ' The program starts anew, as "PasswordGenerator.exe <list>" with a list that is not there;
+        ' a timer closes the message, as the user would.
+        Dim vArgs() As String = Environment.GetCommandLineArgs()
+        Dim vMessages As Integer = 0
+        Dim vTimer As New Timer With {.Interval = 200}
+        AddHandler vTimer.Tick, Sub()
+                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                        If vDialog.Modal Then
+                                            vMessages += 1
+                                            vDialog.Close()
+                                        End If
+                                    Next
+                                End Sub
+        ' The earlier program's windows (a balloon may show) go with it
+        For Each vWindow As Form In New ArrayList(Application.OpenForms)
+            vWindow.Dispose()
+        Next
+        ' What a new process starts with
+        Main.vfrmMain = Nothing : Main.vNewDocuments = 0 : Main.vAppInitialized = False : Main.vMRUs = Nothing
+        mono_runtime_set_main_args(2, New String() {vArgs(0), IO.Path.Combine(IO.Path.GetTempPath(), "pg2005-missing.pwl")})
+        Try
+            vTimer.Start()
+            StartProgram()
+        Finally
+            vTimer.Dispose()
+            mono_runtime_set_main_args(vArgs.Length, vArgs)
+        End Try
+
+        Assert.AreEqual(1, vMessages)
+        Assert.IsTrue(Main.vAppInitialized)
+        Assert.AreEqual(0, Main.vfrmMain.doclist.Documents.Length)
+    End Sub
+
 #Region " The user's settings, kept and put back around a test "
 
     ' Runs one of frmMain's private steps, those the program takes at exit and at start only.
