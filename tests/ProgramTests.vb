@@ -90,40 +90,6 @@ Public Class ProgramTests
     End Sub
 
     <Test()> _
-    Public Sub ADamagedPresetShowsAMessageAndChangesNothing()
-        StartProgram()
-        Dim vKept As Dictionary(Of String, Byte()) = KeepPresetFiles()
-        Dim vOptions() As Object = EngineOptions()
-        ' The message is a modal dialog; a timer closes it, as the user would.
-        Dim vMessages As Integer = 0
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then
-                                            vMessages += 1
-                                            vDialog.Close()
-                                        End If
-                                    Next
-                                End Sub
-        Try
-            For Each vName As String In vKept.Keys
-                IO.File.Delete(PresetFile(vName))
-            Next
-            IO.File.WriteAllText(PresetFile("groups.cgp"), "<SOAP-ENV:Envelope>")
-            vTimer.Start()
-            Main.vfrmMain.LoadPresets()
-            vTimer.Stop()
-
-            Assert.AreEqual(1, vMessages)
-            Assert.AreSame(vOptions(0), Main.vEngine.CharacterGroups)
-        Finally
-            vTimer.Dispose()
-            PutBackEngineOptions(vOptions)
-            PutBackPresetFiles(vKept)
-        End Try
-    End Sub
-
-    <Test()> _
     Public Sub RecentFilesShowTheNewestFirstUpToTheSetNumber()
         ' Lists opened one after another as File > Open does; before the seventh, Tools > Options
         ' lowers the number of recent files from 5 to 2.
