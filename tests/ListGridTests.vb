@@ -15,48 +15,49 @@ Public Class ListGridTests
         GetType(DataGrid).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(vGrid, New Object() {vArgs})
     End Sub
 
+    Private vQuantity As TextBoxTool
+    Private vKept() As Object
+
+    ' New records come selected; the quantity and that option are put back after each test.
+    <SetUp()> _
+    Public Sub KeepTheQuantityAndSelectNewRecords()
+        vQuantity = CType(StartProgram().tmMainToolbars.Tools("Quantity"), TextBoxTool)
+        vKept = New Object() {vQuantity.Text, Main.vSelectNewRecords}
+        Main.vSelectNewRecords = True
+    End Sub
+
+    <TearDown()> _
+    Public Sub PutBackTheQuantityAndSelectNewRecords()
+        vQuantity.Text = vKept(0)
+        Main.vSelectNewRecords = vKept(1)
+    End Sub
+
     ' Generates vCount records into the active list; they come selected.
-    Private Shared Sub Generate(ByVal vCount As Integer)
-        CType(Main.vfrmMain.tmMainToolbars.Tools("Quantity"), TextBoxTool).Text = CStr(vCount)
+    Private Sub Generate(ByVal vCount As Integer)
+        vQuantity.Text = CStr(vCount)
         ClickTool("Generate")
     End Sub
 
     <Test()> _
     Public Sub GenerateFewerRowsThenClickACell()
-        Dim vQuantity As TextBoxTool = CType(StartProgram().tmMainToolbars.Tools("Quantity"), TextBoxTool)
-        Dim vKept() As Object = {vQuantity.Text, Main.vSelectNewRecords}
-        Try
-            Main.vSelectNewRecords = True
-            ClickTool("New")
-            ClickTool("imOverwriteAll")
-            Generate(50)
-            Generate(5)
-            ClickGrid(1, False)
-            Assert.AreEqual(5, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
-        Finally
-            vQuantity.Text = vKept(0)
-            Main.vSelectNewRecords = vKept(1)
-        End Try
+        ClickTool("New")
+        ClickTool("imOverwriteAll")
+        Generate(50)
+        Generate(5)
+        ClickGrid(1, False)
+        Assert.AreEqual(5, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
     End Sub
 
     <Test()> _
     Public Sub DeleteTheLastRowsThenClickARowHeader()
-        Dim vQuantity As TextBoxTool = CType(StartProgram().tmMainToolbars.Tools("Quantity"), TextBoxTool)
-        Dim vKept() As Object = {vQuantity.Text, Main.vSelectNewRecords}
-        Try
-            Main.vSelectNewRecords = True
-            ClickTool("New")
-            Generate(4)
-            ClickGrid(0, True)
-            ClickTool("eInvertSelection")
-            ClickTool("Delete")
-            ClickGrid(0, True)
-            Assert.AreEqual(1, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
-            Assert.AreEqual(1, CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx).SelectedRowsCount)
-        Finally
-            vQuantity.Text = vKept(0)
-            Main.vSelectNewRecords = vKept(1)
-        End Try
+        ClickTool("New")
+        Generate(4)
+        ClickGrid(0, True)
+        ClickTool("eInvertSelection")
+        ClickTool("Delete")
+        ClickGrid(0, True)
+        Assert.AreEqual(1, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+        Assert.AreEqual(1, CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx).SelectedRowsCount)
     End Sub
 
 End Class

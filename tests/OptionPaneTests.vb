@@ -93,17 +93,8 @@ Public Class OptionPaneTests
         StartProgram()
         Dim vKept As Dictionary(Of String, Byte()) = ProgramTests.KeepPresetFiles()
         Dim vOptions() As Object = ProgramTests.EngineOptions()
-        ' Each message is a modal dialog; a timer closes it, as the user would.
-        Dim vMessages As Integer = 0
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then
-                                            vMessages += 1
-                                            vDialog.Close()
-                                        End If
-                                    Next
-                                End Sub
+        ' Each message is a modal dialog, closed as the user would
+        Dim vDialogs As New DialogCloser
         Try
             ' Each of the four presets, renamed as the one of the next kind
             Main.vfrmMain.SavePresets()
@@ -113,14 +104,12 @@ Public Class OptionPaneTests
                 IO.File.Copy(ProgramTests.PresetFile(vNames(i + 1)), ProgramTests.PresetFile(vNames(i)), True)
             Next
             IO.File.WriteAllBytes(ProgramTests.PresetFile(vNames(3)), vFirst)
-            vTimer.Start()
             Main.vfrmMain.LoadPresets()
-            vTimer.Stop()
 
-            Assert.AreEqual(4, vMessages)
+            Assert.AreEqual(4, vDialogs.Closed)
             Assert.AreEqual(vOptions, ProgramTests.EngineOptions())
         Finally
-            vTimer.Dispose()
+            vDialogs.Dispose()
             ProgramTests.PutBackEngineOptions(vOptions)
             ProgramTests.PutBackPresetFiles(vKept)
         End Try

@@ -62,17 +62,11 @@ Public Class PrintExportTests
             Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {"pass" & i, "user" & i})
         Next
         Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.xls")
-        ' Without Excel the program says so in a message box; the timer closes it, so the test
-        ' fails on the missing file instead of waiting.
-        Dim vTimer As New Timer With {.Interval = 500}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then vDialog.Close()
-                                    Next
-                                End Sub
-        vTimer.Start()
-        GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, vPath})
-        vTimer.Dispose()
+        ' Without Excel the program says so in a message box; it is closed, so the test fails on
+        ' the missing file instead of waiting.
+        Using New DialogCloser
+            GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, vPath})
+        End Using
 
         ' Read back as a SpreadsheetML workbook: four rows of two cells
         Dim vXml As New XmlDocument
@@ -95,26 +89,20 @@ Public Class PrintExportTests
 
     <Test()> _
     Public Sub PageSetupOpenedTwiceKeepsTheMargins()
-        ' File > Page Setup in a culture of millimetres, cancelled each time by the timer as a user would
+        ' File > Page Setup in a culture of millimetres, cancelled each time as a user would
         StartProgram()
         ClickTool("New")
         ClickTool("Generate")
         Dim vKept As Margins = CType(Main.vPrintDocument.DefaultPageSettings.Margins.Clone(), Margins)
         Dim vCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Dim vTimer As New Timer With {.Interval = 500}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then vDialog.Close()
-                                    Next
-                                End Sub
+        Dim vDialogs As New DialogCloser
         Try
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            vTimer.Start()
             ClickTool("fPageSetup")
             ClickTool("fPageSetup")
             Assert.AreEqual(vKept, Main.vPrintDocument.DefaultPageSettings.Margins)
         Finally
-            vTimer.Dispose()
+            vDialogs.Dispose()
             Threading.Thread.CurrentThread.CurrentCulture = vCulture
             Main.vPrintDocument.DefaultPageSettings.Margins = vKept
         End Try

@@ -61,3 +61,25 @@ Module ProgramStart
     End Function
 
 End Module
+
+''' <summary>
+''' Closes each modal dialog the program shows while it runs, as the user would, and counts them.
+''' </summary>
+Public Class DialogCloser : Inherits Timer
+
+    Public Closed As Integer
+
+    Public Sub New()
+        Interval = 200
+        AddHandler Tick, Sub()
+                             For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                 If vDialog.Modal Then
+                                     Closed += 1
+                                     vDialog.Close()
+                                 End If
+                             Next
+                         End Sub
+        Start()
+    End Sub
+
+End Class

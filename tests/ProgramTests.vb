@@ -110,14 +110,8 @@ Public Class ProgramTests
         Dim vList As New DataTable("MainTable")
         vList.Columns.Add("Password")
         vList.Columns.Add("Username")
-        ' An error in the program's open shows as a message; the timer closes it, as the user would.
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then vDialog.Close()
-                                    Next
-                                End Sub
-        vTimer.Start()
+        ' An error in the program's open shows as a message, which is closed as the user would.
+        Dim vDialogs As New DialogCloser
         Try
             For i As Integer = 1 To 7
                 Dim vPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "pg2005-recent-" & i & ".pwl")
@@ -129,7 +123,7 @@ Public Class ProgramTests
             Next
             Assert.AreEqual("76", vShown())
         Finally
-            vTimer.Dispose()
+            vDialogs.Dispose()
             Main.vMRUsCount = vKeptCount
             PutBackValues(vKey, vKept)
             RunPrivate("MRUs")
@@ -142,18 +136,8 @@ Public Class ProgramTests
     <Test()> _
     Public Sub AListOnTheCommandLineThatCannotBeReadShowsAMessageAndTheStartGoesOn()
         ' The program starts anew, as "PasswordGenerator.exe <list>" with a list that is not there;
-        ' a timer closes the message, as the user would.
+        ' the message is closed, as the user would.
         Dim vArgs() As String = Environment.GetCommandLineArgs()
-        Dim vMessages As Integer = 0
-        Dim vTimer As New Timer With {.Interval = 200}
-        AddHandler vTimer.Tick, Sub()
-                                    For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                        If vDialog.Modal Then
-                                            vMessages += 1
-                                            vDialog.Close()
-                                        End If
-                                    Next
-                                End Sub
         ' The earlier program's windows (a balloon may show) go with it
         For Each vWindow As Form In New ArrayList(Application.OpenForms)
             vWindow.Dispose()
@@ -161,15 +145,15 @@ Public Class ProgramTests
         ' What a new process starts with
         Main.vfrmMain = Nothing : Main.vNewDocuments = 0 : Main.vAppInitialized = False : Main.vMRUs = Nothing
         mono_runtime_set_main_args(2, New String() {vArgs(0), IO.Path.Combine(IO.Path.GetTempPath(), "pg2005-missing.pwl")})
+        Dim vDialogs As New DialogCloser
         Try
-            vTimer.Start()
             StartProgram()
         Finally
-            vTimer.Dispose()
+            vDialogs.Dispose()
             mono_runtime_set_main_args(vArgs.Length, vArgs)
         End Try
 
-        Assert.AreEqual(1, vMessages)
+        Assert.AreEqual(1, vDialogs.Closed)
         Assert.IsTrue(Main.vAppInitialized)
         Assert.AreEqual(0, Main.vfrmMain.doclist.Documents.Length)
     End Sub
