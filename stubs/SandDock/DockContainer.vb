@@ -58,8 +58,12 @@ Namespace TD.SandDock
             Return vGroups
         End Function
 
+        Private Function OpenPanes() As IEnumerable(Of DockControl)
+            Return Groups().SelectMany(Function(g) g.Panes).Where(Function(p) p.IsOpen)
+        End Function
+
         Private Function AutoHidden() As Boolean
-            Dim vOpen As IEnumerable(Of DockControl) = Groups().SelectMany(Function(g) g.Panes).Where(Function(p) p.IsOpen)
+            Dim vOpen As IEnumerable(Of DockControl) = OpenPanes()
             Return vOpen.Any() AndAlso vOpen.All(Function(p) p.Collapsible)
         End Function
 
@@ -122,7 +126,7 @@ Namespace TD.SandDock
         Private Function StripTabs() As Dictionary(Of DockControl, Rectangle)
             Dim vTabs As New Dictionary(Of DockControl, Rectangle)
             Dim vPos As Integer = 2
-            For Each vPane As DockControl In Groups().SelectMany(Function(g) g.Panes).Where(Function(p) p.IsOpen)
+            For Each vPane As DockControl In OpenPanes()
                 Dim w As Integer = TextRenderer.MeasureText(vPane.TabText, Font).Width + 12
                 vTabs.Add(vPane, If(Dock = DockStyle.Left OrElse Dock = DockStyle.Right, New Rectangle(2, vPos, StripSize - 4, w), New Rectangle(vPos, 2, w, StripSize - 4)))
                 vPos += w + 2
