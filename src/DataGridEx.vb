@@ -82,7 +82,8 @@ Public Class DataGridEx
                         vTempSelectedRows &= CStr(vSelectedRowEnum) & ","
                     End If
                 Next
-                ' Drops the comma after the last index.
+                ' No row gives an empty array; otherwise the comma after the last index is dropped.
+                If vTempSelectedRows = "" Then Return New String() {}
                 vTempSelectedRows = Strings.Left(vTempSelectedRows, Len(vTempSelectedRows) - 1)
                 Return Split(vTempSelectedRows, ",")
             Else : Return Nothing
@@ -106,11 +107,12 @@ Public Class DataGridEx
                 vTempNewDT.Columns.Add(col1)
                 Dim col2 As New DataColumn("username", GetType(System.String))
                 vTempNewDT.Columns.Add(col2)
-                For vSelectedRowEnum = 0 To vTempDT.Rows.Count - 1
+                ' Grid rows are counted in the order of the table's view, which the grid shows.
+                For vSelectedRowEnum = 0 To vTempDT.DefaultView.Count - 1
                     If IsSelected(vSelectedRowEnum) Then
                         ' ItemArray values fill the new columns by position, so the source's first
                         ' two columns must be password and then username.
-                        vTempNewDT.Rows.Add(vTempDT.Rows(vSelectedRowEnum).ItemArray)
+                        vTempNewDT.Rows.Add(vTempDT.DefaultView(vSelectedRowEnum).Row.ItemArray)
                     End If
                 Next
                 Return vTempNewDT
@@ -131,6 +133,7 @@ Public Class DataGridEx
                         vTempSelectedRows &= CStr(vSelectedRowEnum) & ","
                     End If
                 Next
+                If vTempSelectedRows = "" Then Return New String() {}
                 vTempSelectedRows = Strings.Left(vTempSelectedRows, Len(vTempSelectedRows) - 1)
                 Return Split(vTempSelectedRows, ",")
             Else : Return Nothing

@@ -178,10 +178,10 @@ Module UndoRedo
 
         Dim vRemoveActionCount As Integer
 
-        ' Keeps indexes 0 to Position, so Position + 1 actions remain. For example, with Count 5
-        ' and Position 2 it removes indexes 4 and then 3.
+        ' Keeps indexes 0 to Position - 1, the applied actions, so Position actions remain. For
+        ' example, with Count 5 and Position 2 it removes indexes 4, 3 and then 2.
         For vRemoveActionCount = Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Count - 1 To _
-            Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Position + 1 Step -1
+            Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Position Step -1
             Main.vPasswordLists(Main.vCurrentDocument).UndoActions.RemoveAt(vRemoveActionCount)
         Next
 

@@ -183,9 +183,10 @@ Partial Public Class frmMain
         Try
             vDataSet.ReadXml(vPath)
 
-            UMasksBindState(False)
-            ' The copy has no DataSet, which is why the save routines check for one.
+            ' The copy has no DataSet, which is why the save routines check for one. It is taken
+            ' before the grid is unbound, so a file with no table leaves the current list bound.
             vUMasksDataTable = vDataSet.Tables(0).Copy
+            UMasksBindState(False)
             UMasksBindState(True)
             ' The handler is attached to the new table after rebinding; the replaced table's
             ' handler does not carry over.
@@ -236,8 +237,8 @@ Partial Public Class frmMain
         Try
             vDataSet.ReadXml(vPath)
 
-            MasksBindState(False)
             vMasksDataTable = vDataSet.Tables(0).Copy
+            MasksBindState(False)
             MasksBindState(True)
             AddHandler CType(gMasks.DataSource, DataTable).ColumnChanged, AddressOf MaskColumnChanged
         Catch ex As Exception

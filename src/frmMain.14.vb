@@ -288,9 +288,9 @@ Partial Public Class frmMain
                     (CType(tmMainToolbars.Tools("Mode"), ComboBoxTool).SelectedIndex = 2)
                 SetGenMode(True)
             Case "Quantity"
-                ' Text that is not numeric makes CInt throw, and nothing here catches it.
+                ' Text that is not a whole number (an empty box too) leaves the quantity as it was.
                 ' Values of 100 or below, zero and negatives included, are taken as they are.
-                vvalue = CInt(CType(tmMainToolbars.Tools("Quantity"), ComboBoxTool).Text)
+                If Not Integer.TryParse(CType(tmMainToolbars.Tools("Quantity"), ComboBoxTool).Text, vvalue) Then Exit Select
                 If vvalue > 100 Then
                     ' Quantities over 100 are cut to 100 and written back to the box, and a
                     ' balloon explains the limit.

@@ -90,6 +90,7 @@ Partial Public Class frmMain
                 UTMCharacterGroups.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Default
                 UTMDictionaries.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Default
                 UTMDBDictionaries.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Default
+                UTMPronounceable.Style = Infragistics.Win.UltraWinToolbars.ToolbarStyle.Default
 
                 'Main toolbars background.
                 tmMainToolbars.Toolbars(2).Settings.Appearance.ImageBackground = Image.FromFile(Application.StartupPath & "/Data/2005mb.bmp")
@@ -351,14 +352,10 @@ Partial Public Class frmMain
         Dim btnMRU As Infragistics.Win.UltraWinToolbars.ButtonTool
 
         If vMRUs IsNot Nothing Then
-            ' Position of the first recent-file entry, counted back from the end of the menu: with
-            ' 5 tools and 3 saved entries, removal starts at index 2.
-            intI = (mnuRecentFiles.Tools.Count - (UBound(vMRUs) + 1))
-            For intX = 0 To UBound(vMRUs)
-                ' The index stays at intI on every pass because each removal shifts the next
-                ' recent-file entry down into that slot. This only removes the right buttons while
-                ' they are the last UBound(vMRUs) + 1 tools of the menu.
-                tmMainToolbars.Tools.Remove(mnuRecentFiles.Tools(intI))
+            ' Each recent-file entry of the menu is removed, found by its tag from the end of the
+            ' menu; a path skipped as a duplicate below has no entry, so vMRUs may hold more.
+            For intX = mnuRecentFiles.Tools.Count - 1 To 0 Step -1
+                If mnuRecentFiles.Tools(intX).SharedProps.Tag = "mru" Then tmMainToolbars.Tools.Remove(mnuRecentFiles.Tools(intX))
             Next
         End If
 

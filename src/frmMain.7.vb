@@ -188,11 +188,13 @@ Partial Public Class frmMain
     End Sub
     Public Sub LoadDockLayout()
         Try
-            Dim sr As New StreamReader(Application.LocalUserAppDataPath & "\Settings\docks.lay")
-            If sr Is Nothing = False Then
-                SandDockManager1.SetLayout(sr.ReadToEnd)
-                sr.Close()
-            End If
+            ' Using closes the file also when SetLayout throws on a stale or damaged layout.
+            Using sr As New StreamReader(Application.LocalUserAppDataPath & "\Settings\docks.lay")
+                If sr Is Nothing = False Then
+                    SandDockManager1.SetLayout(sr.ReadToEnd)
+                    sr.Close()
+                End If
+            End Using
         Catch
 
         End Try

@@ -289,10 +289,9 @@ Partial Public Class frmMain
 
         If vDialogResult = DialogResult.OK Then
             vDS = ""
-            ' The format comes from the last four characters of the name, compared
-            ' case-sensitively, so only .txt, .csv, .xml and .xls in lower case match; any other
-            ' ending writes no file.
-            vExtension = Microsoft.VisualBasic.Right(fDSave.FileName, 4)
+            ' The format comes from the last four characters of the name, in any case, so only
+            ' .txt, .csv, .xml and .xls match; any other ending writes no file.
+            vExtension = LCase(Microsoft.VisualBasic.Right(fDSave.FileName, 4))
 
             If vExtension = ".txt" Then
                 start = 0
@@ -318,10 +317,10 @@ Partial Public Class frmMain
 
                 For i = start To ending
                     If i < vPasswordLists(doc).DataTable.Rows.Count - 1 Then
-                        ' Values are joined by a comma as they stand, without quoting.
-                        vDS &= vPasswordLists(doc).DataTable.Rows(i)(0) & "," & vPasswordLists(doc).DataTable.Rows(i)(1) & vbCrLf
+                        ' Values are joined by a comma, each quoted where it holds a comma, a quote or a line break.
+                        vDS &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1)) & vbCrLf
                     Else
-                        vDS &= vPasswordLists(doc).DataTable.Rows(i)(0) & "," & vPasswordLists(doc).DataTable.Rows(i)(1)
+                        vDS &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1))
                     End If
                 Next
 
@@ -342,6 +341,16 @@ Partial Public Class frmMain
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' A value as one CSV field: quoted, its quotes doubled, when it holds a comma, a quote or a
+    ''' line break. An empty cell gives an empty field.
+    ''' </summary>
+    Private Function CsvField(ByVal vValue As Object) As String
+        Dim vText As String = Convert.ToString(vValue)
+        If vText.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) = -1 Then Return vText
+        Return """" & Replace(vText, """", """""") & """"
+    End Function
 #End Region
 
 #End Region

@@ -60,4 +60,19 @@ Public Class ListGridTests
         Assert.AreEqual(1, CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx).SelectedRowsCount)
     End Sub
 
+    <Test()> _
+    Public Sub CutAfterAnArrowKeyDroppedTheSelectionChangesNothing()
+        ' A row header clicked, then Down: the grid drops the selection, Cut stays enabled
+        ClickTool("New")
+        Generate(4)
+        ClickGrid(0, True)
+        Dim vGrid As DataGridEx = CType(Main.vfrmMain.doclist.ActiveDocument.Controls(0), DataGridEx)
+        GetType(DataGrid).GetMethod("ProcessGridKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(vGrid, New Object() {New KeyEventArgs(Keys.Down)})
+        Assert.AreEqual(0, vGrid.SelectedRowsCount)
+        Dim vSteps As Integer = Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Count
+        ClickTool("Cut")
+        Assert.AreEqual(4, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+        Assert.AreEqual(vSteps, Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Count)
+    End Sub
+
 End Class

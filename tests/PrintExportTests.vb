@@ -85,6 +85,40 @@ Public Class PrintExportTests
         File.Delete(vPath)
 
         Assert.AreEqual(New String() {"Password,Username", "pass0,user0", "pass1,user1", "pass2,user2"}, vCells.ToArray())
+
+        ' A file that cannot be written: the message, and the culture of before
+        Dim vCulture As Globalization.CultureInfo = Application.CurrentCulture   ' Mono keeps it apart from the thread's
+        Dim vDialogs As New DialogCloser
+        Try
+            Application.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Threading.Thread.CurrentThread.CurrentCulture = Application.CurrentCulture
+            GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, Path.Combine(Path.GetTempPath(), "pg2005-no-folder", "x.xls")})
+            Assert.AreEqual("de-DE", Threading.Thread.CurrentThread.CurrentCulture.Name)
+            Assert.AreEqual(1, vDialogs.Closed)
+        Finally
+            vDialogs.Dispose()
+            Application.CurrentCulture = vCulture
+            Threading.Thread.CurrentThread.CurrentCulture = vCulture
+        End Try
+    End Sub
+
+    <Test()> _
+    Public Sub ExportToCsvQuotesTheValuesThatHoldCommasQuotesOrLineBreaks()
+        ' File > Export with a .csv name typed in the dialog, after two cells were edited
+        StartProgram()
+        ClickTool("New")
+        ClickTool("Generate")
+        Dim vList As DataTable = Main.vPasswordLists(Main.vCurrentDocument).DataTable
+        vList.Rows(0).ItemArray = New String() {"a,b", "say ""hi"""}
+        vList.Rows(1).ItemArray = New String() {"two" & vbCrLf & "lines", "plain"}
+        Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.csv")
+        Using New FileNameTyper(vPath)
+            ClickTool("fExport")
+        End Using
+        Dim vText As String = File.ReadAllText(vPath)
+        File.Delete(vPath)
+
+        StringAssert.StartsWith("""a,b"",""say """"hi""""""" & vbCrLf & """two" & vbCrLf & "lines"",plain" & vbCrLf, vText)
     End Sub
 
     <Test()> _

@@ -83,3 +83,26 @@ Public Class DialogCloser : Inherits Timer
     End Sub
 
 End Class
+
+''' <summary>
+''' Types a path into the file name box of the next file dialog the program shows (Mono's) and
+''' presses Save, as the user would.
+''' </summary>
+Public Class FileNameTyper : Inherits Timer
+
+    Public Sub New(ByVal vPath As String)
+        Interval = 200
+        AddHandler Tick, Sub()
+                             For Each vDialog As Form In New ArrayList(Application.OpenForms)
+                                 If vDialog.Modal Then
+                                     [Stop]()
+                                     vDialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vPath
+                                     vDialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                                     Exit For
+                                 End If
+                             Next
+                         End Sub
+        Start()
+    End Sub
+
+End Class

@@ -90,6 +90,10 @@ Public Class ToolbarDockingTests
             ClickTool("New")
             ClickTool("Generate")
             Assert.AreEqual(20, Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count)
+            ' A cleared box, or text that is no number, keeps the quantity
+            vBox.Text = ""
+            vBox.Text = "abc"
+            Assert.AreEqual(20, Main.vPasswordsQuantity)
 
             vBox.Text = "150"
             Assert.AreEqual(100, Main.vPasswordsQuantity)
