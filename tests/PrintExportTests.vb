@@ -112,7 +112,7 @@ Public Class PrintExportTests
         vList.Rows(0).ItemArray = New String() {"a,b", "say ""hi"""}
         vList.Rows(1).ItemArray = New String() {"two" & vbCrLf & "lines", "plain"}
         Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.csv")
-        Using New FileNameTyper(vPath)
+        Using New DialogCloser(vPath)
             ClickTool("fExport")
         End Using
         Dim vText As String = File.ReadAllText(vPath)

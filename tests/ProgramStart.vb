@@ -64,41 +64,26 @@ End Module
 
 ''' <summary>
 ''' Closes each modal dialog the program shows while it runs, as the user would, and counts them.
+''' Given a path, it first types it into the file name box of the program's file dialog (Mono's)
+''' and presses Save.
 ''' </summary>
 Public Class DialogCloser : Inherits Timer
 
     Public Closed As Integer
 
-    Public Sub New()
+    Public Sub New(Optional ByVal vPath As String = Nothing)
         Interval = 200
         AddHandler Tick, Sub()
                              For Each vDialog As Form In New ArrayList(Application.OpenForms)
                                  If vDialog.Modal Then
                                      Closed += 1
-                                     vDialog.Close()
-                                 End If
-                             Next
-                         End Sub
-        Start()
-    End Sub
-
-End Class
-
-''' <summary>
-''' Types a path into the file name box of the next file dialog the program shows (Mono's) and
-''' presses Save, as the user would.
-''' </summary>
-Public Class FileNameTyper : Inherits Timer
-
-    Public Sub New(ByVal vPath As String)
-        Interval = 200
-        AddHandler Tick, Sub()
-                             For Each vDialog As Form In New ArrayList(Application.OpenForms)
-                                 If vDialog.Modal Then
-                                     [Stop]()
-                                     vDialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vPath
-                                     vDialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
-                                     Exit For
+                                     If vPath Is Nothing Then
+                                         vDialog.Close()
+                                     Else
+                                         vDialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = vPath
+                                         vPath = Nothing
+                                         vDialog.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                                     End If
                                  End If
                              Next
                          End Sub
