@@ -64,8 +64,9 @@ Public Class PrintExportTests
         Dim vPath As String = Path.Combine(Path.GetTempPath(), "pg2005-export-test.xls")
         ' Without Excel the program says so in a message box; it is closed, so the test fails on
         ' the missing file instead of waiting.
+        Dim vExport As Reflection.MethodInfo = GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Using New DialogCloser
-            GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, vPath})
+            vExport.Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, vPath})
         End Using
 
         ' Read back as a SpreadsheetML workbook: four rows of two cells
@@ -92,7 +93,7 @@ Public Class PrintExportTests
         Try
             Application.CurrentCulture = New Globalization.CultureInfo("de-DE")
             Threading.Thread.CurrentThread.CurrentCulture = Application.CurrentCulture
-            GetType(frmMain).GetMethod("ExportToExcel", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, Path.Combine(Path.GetTempPath(), "pg2005-no-folder", "x.xls")})
+            vExport.Invoke(Main.vfrmMain, New Object() {Main.vCurrentDocument, Path.Combine(Path.GetTempPath(), "pg2005-no-folder", "x.xls")})
             Assert.AreEqual("de-DE", Threading.Thread.CurrentThread.CurrentCulture.Name)
             Assert.AreEqual(1, vDialogs.Closed)
         Finally
