@@ -6,7 +6,7 @@ Partial Public Class frmOptions
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' The program's settings key (frmMain.8/9 use the same one).
+    ''' The program's settings key (LoadMiscSettings and SaveMiscSettings of frmMain use the same one).
     ''' </summary>
     Friend Shared ReadOnly SettingsKey As String = "SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\"
 
