@@ -134,30 +134,30 @@ Public Class PasswordLists
         End Set
     End Property
 
-    Public Function Add(ByVal ds As PasswordList) As Integer
+    Public Function Add(ByVal pl As PasswordList) As Integer
         ' Returns the index at which the document was stored.
-        Dim idx As Integer = List.Add(ds)
+        Dim idx As Integer = List.Add(pl)
         Return idx
     End Function
 
-    Public Sub Insert(ByVal Index As Integer, ByVal ds As PasswordList)
-        List.Insert(Index, ds)
+    Public Sub Insert(ByVal Index As Integer, ByVal pl As PasswordList)
+        List.Insert(Index, pl)
     End Sub
 
     Public Overloads Sub Clear()
         MyBase.Clear()
     End Sub
 
-    Public Sub Remove(ByVal ds As PasswordList)
-        List.Remove(ds)
+    Public Sub Remove(ByVal pl As PasswordList)
+        List.Remove(pl)
     End Sub
 
-    Public Function Contains(ByVal ds As PasswordList) As Boolean
-        Return List.Contains(ds)
+    Public Function Contains(ByVal pl As PasswordList) As Boolean
+        Return List.Contains(pl)
     End Function
 
-    Public Function IndexOf(ByVal ds As PasswordList) As Integer
-        Return List.IndexOf(ds)
+    Public Function IndexOf(ByVal pl As PasswordList) As Integer
+        Return List.IndexOf(pl)
     End Function
 
 End Class
@@ -177,29 +177,29 @@ Public Class DataViews
         End Set
     End Property
 
-    Public Function Add(ByVal ds As DataView) As Integer
-        Dim idx As Integer = List.Add(ds)
+    Public Function Add(ByVal dv As DataView) As Integer
+        Dim idx As Integer = List.Add(dv)
         Return idx
     End Function
 
-    Public Sub Insert(ByVal Index As Integer, ByVal ds As DataView)
-        List.Insert(Index, ds)
+    Public Sub Insert(ByVal Index As Integer, ByVal dv As DataView)
+        List.Insert(Index, dv)
     End Sub
 
     Public Overloads Sub Clear()
         MyBase.Clear()
     End Sub
 
-    Public Sub Remove(ByVal ds As DataView)
-        List.Remove(ds)
+    Public Sub Remove(ByVal dv As DataView)
+        List.Remove(dv)
     End Sub
 
-    Public Function Contains(ByVal ds As DataView) As Boolean
-        Return List.Contains(ds)
+    Public Function Contains(ByVal dv As DataView) As Boolean
+        Return List.Contains(dv)
     End Function
 
-    Public Function IndexOf(ByVal ds As DataView) As Integer
-        Return List.IndexOf(ds)
+    Public Function IndexOf(ByVal dv As DataView) As Integer
+        Return List.IndexOf(dv)
     End Function
 
 End Class

@@ -38,14 +38,14 @@ Public Class DataGridEx
     ReadOnly Property SelectedRowsLB() As Integer
         Get
             Dim vTempDT As DataTable
-            Dim vCount As Integer
+            Dim vRow As Integer
             vTempDT = DataSource
-            For vCount = 0 To vTempDT.Rows.Count - 1
-                If IsSelected(vCount) Then
+            For vRow = 0 To vTempDT.Rows.Count - 1
+                If IsSelected(vRow) Then
                     Exit For
                 End If
             Next
-            Return vCount
+            Return vRow
         End Get
     End Property
 
@@ -56,14 +56,14 @@ Public Class DataGridEx
     ReadOnly Property SelectedRowsUB() As Integer
         Get
             Dim vTempDT As DataTable
-            Dim vCount As Integer
+            Dim vRow As Integer
             vTempDT = DataSource
-            For vCount = vTempDT.Rows.Count - 1 To 0 Step -1
-                If IsSelected(vCount) Then
+            For vRow = vTempDT.Rows.Count - 1 To 0 Step -1
+                If IsSelected(vRow) Then
                     Exit For
                 End If
             Next
-            Return vCount
+            Return vRow
         End Get
     End Property
 
@@ -125,17 +125,17 @@ Public Class DataGridEx
         Get
             If vRowHeaderClick Then
                 Dim vSelectedRowEnum As Integer
-                Dim vTempSelectedRows As String = ""
+                Dim vTempNotSelectedRows As String = ""
                 Dim vTempDT As DataTable
                 vTempDT = DataSource
                 For vSelectedRowEnum = 0 To vTempDT.Rows.Count - 1
                     If Not IsSelected(vSelectedRowEnum) Then
-                        vTempSelectedRows &= CStr(vSelectedRowEnum) & ","
+                        vTempNotSelectedRows &= CStr(vSelectedRowEnum) & ","
                     End If
                 Next
-                If vTempSelectedRows = "" Then Return New String() {}
-                vTempSelectedRows = Strings.Left(vTempSelectedRows, Len(vTempSelectedRows) - 1)
-                Return Split(vTempSelectedRows, ",")
+                If vTempNotSelectedRows = "" Then Return New String() {}
+                vTempNotSelectedRows = Strings.Left(vTempNotSelectedRows, Len(vTempNotSelectedRows) - 1)
+                Return Split(vTempNotSelectedRows, ",")
             Else : Return Nothing
             End If
         End Get

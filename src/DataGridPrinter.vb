@@ -8,13 +8,13 @@ Imports System.Drawing.Printing
 Public Class DataGridPrinter
 
     ' The grid the list is shown in; its column titles and font are used for printing
-    Private _DtataGrid As DataGrid
-    Public Property DtataGrid() As DataGrid
+    Private _DataGrid As DataGrid
+    Public Property DataGrid() As DataGrid
         Get
-            Return Me._DtataGrid
+            Return Me._DataGrid
         End Get
         Set(ByVal value As DataGrid)
-            Me._DtataGrid = value
+            Me._DataGrid = value
         End Set
     End Property
 
@@ -95,9 +95,9 @@ Public Class DataGridPrinter
             g.ScaleTransform(0.72F, 0.72F)
         End If
 
-        Dim vColumns As GridColumnStylesCollection = Me.DtataGrid.TableStyles(0).GridColumnStyles
-        Dim vFont As Font = Me.DtataGrid.Font
-        Dim vHeaderFont As New Font(Me.DtataGrid.TableStyles(0).HeaderFont, FontStyle.Bold)
+        Dim vColumns As GridColumnStylesCollection = Me.DataGrid.TableStyles(0).GridColumnStyles
+        Dim vFont As Font = Me.DataGrid.Font
+        Dim vHeaderFont As New Font(Me.DataGrid.TableStyles(0).HeaderFont, FontStyle.Bold)
         Dim vLineHeight As Single = vFont.GetHeight(100) + 4
         Dim vColumnWidth As Single = vBounds.Width / vColumns.Count
         Dim vFormat As New StringFormat(StringFormatFlags.NoWrap)

@@ -93,7 +93,7 @@ Module Main
         vfrmTrial = New frmTrial
 
         vfrmMain = New frmMain
-        ' Shown before Initialize: SetSpStatus shows its progress in the window's status bar, and
+        ' Shown before Initialize: SetStartupStatus shows its progress in the window's status bar, and
         ' Mono binds a list's grid to its table only once the grid's window exists, so a list
         ' opened from the command line needs the window created.
         vfrmMain.Show()

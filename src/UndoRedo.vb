@@ -176,13 +176,13 @@ Module UndoRedo
         ' The other actions that were undone, now need to be cleared from the collection
         ' since a new set of actions is now being carried out
 
-        Dim vRemoveActionCount As Integer
+        Dim vRemoveIndex As Integer
 
         ' Keeps indexes 0 to Position - 1, the applied actions, so Position actions remain. For
         ' example, with Count 5 and Position 2 it removes indexes 4, 3 and then 2.
-        For vRemoveActionCount = Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Count - 1 To _
+        For vRemoveIndex = Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Count - 1 To _
             Main.vPasswordLists(Main.vCurrentDocument).UndoActions.Position Step -1
-            Main.vPasswordLists(Main.vCurrentDocument).UndoActions.RemoveAt(vRemoveActionCount)
+            Main.vPasswordLists(Main.vCurrentDocument).UndoActions.RemoveAt(vRemoveIndex)
         Next
 
     End Sub

@@ -57,7 +57,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Shows start-up progress in the status bar's first panel.
     ''' </summary>
-    Private Sub SetSpStatus(ByVal vText As String)
+    Private Sub SetStartupStatus(ByVal vText As String)
         StatusBar.Panels(0).Text = vText
         StatusBar.Update()
     End Sub

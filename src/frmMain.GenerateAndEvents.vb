@@ -37,10 +37,10 @@ Partial Public Class frmMain
 
         IsGenerating(True)
         StatusBar.Panels(0).Text = "Generating passwords..."
-        Dim vgm As DataGridEx
+        Dim vGrid As DataGridEx
         Dim vPosition As Integer
-        Dim vu As Integer
-        Dim vp As Integer
+        Dim vItem As Integer
+        Dim vFirstNewRow As Integer
         Dim vPasswords() As String
         Dim vMax As Integer
         Select Case vMode
@@ -107,11 +107,11 @@ Partial Public Class frmMain
 
         If Main.vCopyToClipboard Then
             If Not vUsernames Is Nothing Then
-                Dim vToCB(vMax - 1) As String
+                Dim vClipboardLines(vMax - 1) As String
                 For i As Integer = 0 To vMax - 1
-                    vToCB(i) = vPasswords(i) & " - " & vUsernames(i)
+                    vClipboardLines(i) = vPasswords(i) & " - " & vUsernames(i)
                 Next
-                Clipboard.SetDataObject(ArrayToString(vToCB, vbCrLf), True)
+                Clipboard.SetDataObject(ArrayToString(vClipboardLines, vbCrLf), True)
             Else
                 Clipboard.SetDataObject(ArrayToString(vPasswords, vbCrLf), True)
             End If
@@ -119,38 +119,38 @@ Partial Public Class frmMain
 
         ' The active document's first control is expected to be the DataGridEx that shows the
         ' list.
-        vgm = CType(doclist.ActiveDocument.Controls(0), DataGridEx)
+        vGrid = CType(doclist.ActiveDocument.Controls(0), DataGridEx)
 
         Select Case vInsertionMode
             Case InsertionMode.OverwriteAll
                 ' Binding is switched off during the bulk row adds and restored afterwards.
                 DataGridBindState(False)
                 Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Clear()
-                ' vp is the first new row index: 0 here because the list was cleared, and the old
-                ' row count in Append.
-                vp = 0
+                ' The first new row index is 0 here because the list was cleared, and the old row
+                ' count in Append.
+                vFirstNewRow = 0
                 If vUsernames Is Nothing Then
-                    For vu = 0 To UBound(vPasswords, 1)
-                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vu), ""})
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vItem), ""})
                     Next
                 Else
-                    For vu = 0 To UBound(vPasswords, 1)
-                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vu), vUsernames(vu)})
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vItem), vUsernames(vItem)})
                     Next
                 End If
                 DataGridBindState(True)
                 If Main.vSelectNewRecords Then
-                    For vu = 0 To UBound(vPasswords, 1)
-                        vgm.Select(vp + vu)
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        vGrid.Select(vFirstNewRow + vItem)
                     Next
                     ' vRowHeaderClick is set as a row-header click would set it, so the new rows
                     ' count as a row selection.
-                    vgm.vRowHeaderClick = True
+                    vGrid.vRowHeaderClick = True
                 End If
             Case InsertionMode.OverwriteSelected
                 ' The selected rows are deleted first, and the new rows go in at the current row.
                 DoDelete(False, True, False)
-                vPosition = vgm.CurrentRowIndex
+                vPosition = vGrid.CurrentRowIndex
                 ' With no current row the index is -1, so insertion starts at row 0.
                 If vPosition < 0 Then vPosition = 0
                 If vUsernames Is Nothing Then
@@ -161,7 +161,7 @@ Partial Public Class frmMain
                     Insert(MergeArrays(vPasswords, vUsernames, vbTab), vPosition, False)
                 End If
             Case InsertionMode.Insert
-                vPosition = vgm.CurrentRowIndex
+                vPosition = vGrid.CurrentRowIndex
                 If vPosition < 0 Then vPosition = 0
                 If vUsernames Is Nothing Then
                     Insert(vPasswords, vPosition, False)
@@ -170,22 +170,22 @@ Partial Public Class frmMain
                 End If
             Case InsertionMode.Append
                 DataGridBindState(False)
-                vp = Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count
+                vFirstNewRow = Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Count
                 If vUsernames Is Nothing Then
-                    For vu = 0 To UBound(vPasswords, 1)
-                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vu), ""})
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vItem), ""})
                     Next
                 Else
-                    For vu = 0 To UBound(vPasswords, 1)
-                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vu), vUsernames(vu)})
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        Main.vPasswordLists(Main.vCurrentDocument).DataTable.Rows.Add(New String() {vPasswords(vItem), vUsernames(vItem)})
                     Next
                 End If
                 DataGridBindState(True)
                 If Main.vSelectNewRecords Then
-                    For vu = 0 To UBound(vPasswords, 1)
-                        vgm.Select(vp + vu)
+                    For vItem = 0 To UBound(vPasswords, 1)
+                        vGrid.Select(vFirstNewRow + vItem)
                     Next
-                    vgm.vRowHeaderClick = True
+                    vGrid.vRowHeaderClick = True
                 End If
         End Select
 
@@ -281,9 +281,9 @@ Partial Public Class frmMain
         vTGSCount = 0
         vTGSCur = 0
         tGSel.Enabled = True
-        Dim vgm As DataGridEx = CType(doclist.ActiveDocument.Controls(0), DataGridEx)
+        Dim vGrid As DataGridEx = CType(doclist.ActiveDocument.Controls(0), DataGridEx)
         Dim vHTI As DataGrid.HitTestInfo
-        vHTI = vgm.HitTest(e.X, e.Y)
+        vHTI = vGrid.HitTest(e.X, e.Y)
         vGridHitType = vHTI.Type
         GenerateState()
         If e.Button = MouseButtons.Right Then
@@ -291,7 +291,7 @@ Partial Public Class frmMain
             vhtiColumn = vHTI.Column
             ' A right-click moves the current cell to the clicked cell, so context-menu actions
             ' apply there. The row and column are kept for CMC_Popup.
-            vgm.CurrentCell = New DataGridCell(vHTI.Row, vHTI.Column)
+            vGrid.CurrentCell = New DataGridCell(vHTI.Row, vHTI.Column)
         End If
     End Sub
 
@@ -309,8 +309,8 @@ Partial Public Class frmMain
 
     Private Sub GridMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
         If (vGridHitType = DataGrid.HitTestType.RowHeader) And (e.Button = MouseButtons.Left) And (vGridMouseDown = True) Then
-            Dim vgm As DataGridEx = CType(sender, DataGridEx)
-            With vgm
+            Dim vGrid As DataGridEx = CType(sender, DataGridEx)
+            With vGrid
                 ' While dragging over row headers, the cursor is confined to the grid inset by 3
                 ' pixels on each side.
                 Cursor.Clip = .RectangleToScreen(New Rectangle(.Left + 3, .Top + 3, .Width - 6, .Height - 6))
@@ -319,13 +319,13 @@ Partial Public Class frmMain
                 If vTGSCur <> vTGSCount Then
                     ' The hit test uses x = 10 so it finds the row under the pointer's height
                     ' whatever the horizontal position.
-                    Dim vHTI As DataGrid.HitTestInfo = vgm.HitTest(10, e.Y)
+                    Dim vHTI As DataGrid.HitTestInfo = vGrid.HitTest(10, e.Y)
                     ' A pointer within 15 pixels of the bottom or top edge scrolls one row in that
                     ' direction.
                     If .Height - e.Y < 15 Then
-                        vgm.ScrollToRow(vHTI.Row + 1)
+                        vGrid.ScrollToRow(vHTI.Row + 1)
                     ElseIf e.Y < 15 Then
-                        vgm.ScrollToRow(vHTI.Row - 1)
+                        vGrid.ScrollToRow(vHTI.Row - 1)
                     End If
                     vTGSCur = vTGSCount
                 End If
@@ -346,12 +346,12 @@ Partial Public Class frmMain
     'Printing
     Private Sub PrintDocumentPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim vGraphics As Graphics = e.Graphics
-        Dim vDone As Boolean = Main.vDataGridPrinter.DrawDataGrid(vGraphics)
+        Dim vHasMorePages As Boolean = Main.vDataGridPrinter.DrawDataGrid(vGraphics)
         'If your application comes with its own print preview dialog you will
         'need to set the "HasMorePages" property of the print page event arguments 
         'each time a page is printed to let the application know whether to 
         'print more pages.
-        If vDone Then
+        If vHasMorePages Then
             ' When DrawDataGrid returns True, another page is requested and the page number
             ' advances. Otherwise the counters are reset so the next print job starts at page 1.
             e.HasMorePages = True

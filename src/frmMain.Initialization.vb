@@ -26,7 +26,7 @@ Partial Public Class frmMain
     Friend WithEvents doclist As TD.SandDock.DocumentContainer
 
     Private vfrmLoaded As Boolean
-    Private DoNewDoc As Boolean
+    Private vCreatingDocument As Boolean
 #End Region
 
 #Region " Initialization Methods "
@@ -78,7 +78,7 @@ Partial Public Class frmMain
             .LetterCaseMask = "A"
         End With
 
-        SetSpStatus("Loading Dictionaries...")
+        SetStartupStatus("Loading Dictionaries...")
 
         ' Dictionary files are resolved against the executable's folder, not the working
         ' directory.
@@ -94,7 +94,7 @@ Partial Public Class frmMain
         vEngine.Dictionaries.MovieCharactersDictionary = vMovieCharactersDictionary
         vEngine.Dictionaries.CustomDictionaries = vCustomDictionariesCollection
 
-        SetSpStatus("Loading Masks...")
+        SetStartupStatus("Loading Masks...")
 
         With vMasksDataTable
             .TableName = "MasksTable"
@@ -124,7 +124,7 @@ Partial Public Class frmMain
 
             ' The grid's original font is kept for the headers and the Name edit box before the
             ' cells switch to Arial 8.
-            Dim espFont As System.Drawing.Font = .Font
+            Dim vOriginalFont As System.Drawing.Font = .Font
             .Font = New System.Drawing.Font("Arial", 8.0!)
 
             .CaptionVisible = False
@@ -138,7 +138,7 @@ Partial Public Class frmMain
 
             .TableStyles(0).PreferredColumnWidth = 220
             .TableStyles(0).RowHeadersVisible = True
-            .TableStyles(0).HeaderFont = espFont
+            .TableStyles(0).HeaderFont = vOriginalFont
             .TableStyles(0).AllowSorting = False
 
             Dim vTS1 As New System.Windows.Forms.DataGridTextBoxColumn
@@ -146,7 +146,7 @@ Partial Public Class frmMain
                 .MappingName = "Name"
                 .HeaderText = "Name"
                 .NullText = ""
-                .TextBox.Font = espFont
+                .TextBox.Font = vOriginalFont
             End With
             .TableStyles(0).GridColumnStyles.Add(vTS1)
 
@@ -188,7 +188,7 @@ Partial Public Class frmMain
 
         With gUMasks
 
-            Dim espFont As System.Drawing.Font = .Font
+            Dim vOriginalFont As System.Drawing.Font = .Font
             .Font = New System.Drawing.Font("Arial", 8.0!)
 
             .CaptionVisible = False
@@ -202,7 +202,7 @@ Partial Public Class frmMain
 
             .TableStyles(0).PreferredColumnWidth = 220
             .TableStyles(0).RowHeadersVisible = True
-            .TableStyles(0).HeaderFont = espFont
+            .TableStyles(0).HeaderFont = vOriginalFont
             .TableStyles(0).AllowSorting = False
 
             Dim vTS1 As New System.Windows.Forms.DataGridTextBoxColumn
@@ -210,7 +210,7 @@ Partial Public Class frmMain
                 .MappingName = "Name"
                 .HeaderText = "Name"
                 .NullText = ""
-                .TextBox.Font = espFont
+                .TextBox.Font = vOriginalFont
             End With
             .TableStyles(0).GridColumnStyles.Add(vTS1)
 
@@ -230,12 +230,12 @@ Partial Public Class frmMain
         ' This depends on DataSource being the DataTable itself, as with gMasks.
         AddHandler CType(gUMasks.DataSource, DataTable).ColumnChanged, AddressOf UMaskColumnChanged
 
-        SetSpStatus("Loading Presets...")
+        SetStartupStatus("Loading Presets...")
         ' This runs after the defaults above are assigned, so any values the presets set take
         ' precedence over them.
         If vSaveSPresets Then LoadPresets()
 
-        SetSpStatus("Loading Interface Objects...")
+        SetStartupStatus("Loading Interface Objects...")
         ' The grids are bound after presets load, so they point at whichever option objects are
         ' current at that point.
         pgvPasswordOptions.SelectedObject = vEngine.PasswordOptions
@@ -302,7 +302,7 @@ Partial Public Class frmMain
 
         Render()
 
-        SetSpStatus("Applying User Settings...")
+        SetStartupStatus("Applying User Settings...")
 
         LoadMiscSettings()
         OpenToolbarsLayout()
@@ -484,7 +484,7 @@ Partial Public Class frmMain
     End Function
     Private Sub DoNewDocument(ByVal SavePath As String, ByVal dTable As DataTable)
 
-        DoNewDoc = True
+        vCreatingDocument = True
 
         ' An empty path means an unsaved list, which is never checked for duplicates.
         If SavePath <> "" Then
@@ -529,13 +529,13 @@ Partial Public Class frmMain
 
         Dim dataGrid As DataGridEx
 
-        Dim espFont As System.Drawing.Font
+        Dim vOriginalFont As System.Drawing.Font
 
 
         dataGrid = New DataGridEx
         With dataGrid
 
-            espFont = .Font
+            vOriginalFont = .Font
             ' A monospaced font keeps generated characters aligned in the list.
             .Font = New System.Drawing.Font("Courier New", 9.0!)
 
@@ -554,7 +554,7 @@ Partial Public Class frmMain
 
             .TableStyles(0).PreferredColumnWidth = 150
             .TableStyles(0).RowHeadersVisible = True
-            .TableStyles(0).HeaderFont = espFont
+            .TableStyles(0).HeaderFont = vOriginalFont
             .TableStyles(0).AllowSorting = False
             .AllowSorting = False
 
@@ -601,7 +601,7 @@ Partial Public Class frmMain
         ' The document just added is the last one, so it becomes the active tab.
         doclist.ActiveDocument = doclist.Documents(doclist.Documents.Length - 1)
 
-        DoNewDoc = False
+        vCreatingDocument = False
     End Sub
     Public Sub NewDocument()
         Dim dTable As New DataTable()

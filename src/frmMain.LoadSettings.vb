@@ -205,31 +205,31 @@ Partial Public Class frmMain
     Private Sub SetPGTBSort()
         ' The tools at these positions must be state buttons, or the assignments below fail on
         ' conversion.
-        Dim vT1, vT2, vT3, vT4, vT5, vT6 As Infragistics.Win.UltraWinToolbars.StateButtonTool
-        vT1 = UTMPasswordOptions.Toolbars(0).Tools(0)
-        vT2 = UTMPasswordOptions.Toolbars(0).Tools(1)
-        vT3 = UTMCharacterGroups.Toolbars(0).Tools(2)
-        vT4 = UTMCharacterGroups.Toolbars(0).Tools(3)
-        vT5 = UTMDictionaries.Toolbars(0).Tools(2)
-        vT6 = UTMDictionaries.Toolbars(0).Tools(3)
+        Dim vPOCategorized, vPOAlphabetic, vCGCategorized, vCGAlphabetic, vDCategorized, vDAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool
+        vPOCategorized = UTMPasswordOptions.Toolbars(0).Tools(0)
+        vPOAlphabetic = UTMPasswordOptions.Toolbars(0).Tools(1)
+        vCGCategorized = UTMCharacterGroups.Toolbars(0).Tools(2)
+        vCGAlphabetic = UTMCharacterGroups.Toolbars(0).Tools(3)
+        vDCategorized = UTMDictionaries.Toolbars(0).Tools(2)
+        vDAlphabetic = UTMDictionaries.Toolbars(0).Tools(3)
 
         Select Case pgvPasswordOptions.PropertySort 'Select settings
-            Case PropertySort.NoSort : vT1.Checked = False : vT2.Checked = False
-            Case PropertySort.Categorized : vT1.Checked = True : vT2.Checked = False
-            Case PropertySort.Alphabetical : vT1.Checked = False : vT2.Checked = True
-            Case PropertySort.CategorizedAlphabetical : vT1.Checked = True : vT2.Checked = True
+            Case PropertySort.NoSort : vPOCategorized.Checked = False : vPOAlphabetic.Checked = False
+            Case PropertySort.Categorized : vPOCategorized.Checked = True : vPOAlphabetic.Checked = False
+            Case PropertySort.Alphabetical : vPOCategorized.Checked = False : vPOAlphabetic.Checked = True
+            Case PropertySort.CategorizedAlphabetical : vPOCategorized.Checked = True : vPOAlphabetic.Checked = True
         End Select
         Select Case pgvCharacterGroups.PropertySort
-            Case PropertySort.NoSort : vT3.Checked = False : vT4.Checked = False
-            Case PropertySort.Categorized : vT3.Checked = True : vT4.Checked = False
-            Case PropertySort.Alphabetical : vT3.Checked = False : vT4.Checked = True
-            Case PropertySort.CategorizedAlphabetical : vT3.Checked = True : vT4.Checked = True
+            Case PropertySort.NoSort : vCGCategorized.Checked = False : vCGAlphabetic.Checked = False
+            Case PropertySort.Categorized : vCGCategorized.Checked = True : vCGAlphabetic.Checked = False
+            Case PropertySort.Alphabetical : vCGCategorized.Checked = False : vCGAlphabetic.Checked = True
+            Case PropertySort.CategorizedAlphabetical : vCGCategorized.Checked = True : vCGAlphabetic.Checked = True
         End Select
         Select Case pgvDictionaries.PropertySort
-            Case PropertySort.NoSort : vT5.Checked = False : vT6.Checked = False
-            Case PropertySort.Categorized : vT5.Checked = True : vT6.Checked = False
-            Case PropertySort.Alphabetical : vT5.Checked = False : vT6.Checked = True
-            Case PropertySort.CategorizedAlphabetical : vT5.Checked = True : vT6.Checked = True
+            Case PropertySort.NoSort : vDCategorized.Checked = False : vDAlphabetic.Checked = False
+            Case PropertySort.Categorized : vDCategorized.Checked = True : vDAlphabetic.Checked = False
+            Case PropertySort.Alphabetical : vDCategorized.Checked = False : vDAlphabetic.Checked = True
+            Case PropertySort.CategorizedAlphabetical : vDCategorized.Checked = True : vDAlphabetic.Checked = True
         End Select
     End Sub
 #End Region

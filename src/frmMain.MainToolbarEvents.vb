@@ -253,9 +253,9 @@ Partial Public Class frmMain
                     ' to open.
                     Case "mru" : DoOpen(Strings.Right(e.Tool.Key, Strings.Len(e.Tool.Key) - 3))
                     Case "window"
-                        ' While DoNewDoc is True, window-list clicks leave the active document
+                        ' While vCreatingDocument is True, window-list clicks leave the active document
                         ' unchanged.
-                        If DoNewDoc = True Then Exit Select
+                        If vCreatingDocument = True Then Exit Select
                         ' The caption of the clicked window entry must match a document title,
                         ' because that title is the only link back to the document.
                         doclist.ActiveDocument = GetDocumentByTitle(CType(e.Tool, StateButtonTool).SharedProps.Caption)

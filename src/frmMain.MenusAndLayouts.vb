@@ -12,20 +12,20 @@ Partial Public Class frmMain
         If vMRUs Is Nothing Then
             MRUs()
         End If
-        Dim mru As Integer = UBound(vMRUs)
+        Dim vLastIndex As Integer = UBound(vMRUs)
         Dim arr As String() = vMRUs
         If vMRUs IsNot Nothing Then
             If Not ItemExists(vMRUs, Path) Then
-                Array.Reverse(arr)   ' oldest first, as in the other branch (arr is vMRUs here)
+                Array.Reverse(arr)   ' oldest first, as in the other branch; arr and vMRUs are the same array
                 ' When the list already holds vMRUsCount entries, the oldest (index 0) is dropped
                 ' and the rest shift down one. With vMRUsCount = 5 and a,b,c,d,e, the list becomes
                 ' b,c,d,e plus the new path.
                 If UBound(vMRUs) + 1 >= vMRUsCount Then
                     ReDim Preserve arr(vMRUsCount - 2)
-                    Array.Copy(vMRUs, UBound(vMRUs) + 2 - vMRUsCount, arr, 0, vMRUsCount - 1)   ' the newest, also under a lowered count
+                    Array.Copy(vMRUs, UBound(vMRUs) + 2 - vMRUsCount, arr, 0, vMRUsCount - 1)   ' the newest vMRUsCount - 1 entries, also when vMRUsCount was lowered
                     ReDim Preserve arr(vMRUsCount - 1)
                 Else
-                    ReDim Preserve arr(mru + 1)
+                    ReDim Preserve arr(vLastIndex + 1)
                 End If
                 arr(UBound(arr)) = Path
             Else
@@ -40,8 +40,7 @@ Partial Public Class frmMain
             ' path includes the first 8 characters of ProductVersion, so each version keeps its
             ' own list.
             My.Computer.Registry.CurrentUser.DeleteSubKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS")
-            Dim loopto As Integer = UBound(arr)
-            For I As Integer = 0 To loopto
+            For I As Integer = 0 To UBound(arr)
                 ' Value names are 1-based positions, so arr(0) is stored as "1".
                 GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").SetValue(CStr(I + 1), (arr(I)))
             Next
@@ -148,25 +147,25 @@ Partial Public Class frmMain
         OpenPronounceablePreset(Application.LocalUserAppDataPath & "\Settings\pronounceable.pnp")
     End Sub
     Public Sub SaveToolbarsLayout()
-        Dim strWriter As Stream
-        strWriter = New FileStream(Application.LocalUserAppDataPath & "\Settings\toolbars.lay", FileMode.OpenOrCreate)
-        strWriter.Seek(0, SeekOrigin.Begin)
-        tmMainToolbars.SaveAsBinary(strWriter, True)
-        strWriter.Close()
+        Dim vStream As Stream
+        vStream = New FileStream(Application.LocalUserAppDataPath & "\Settings\toolbars.lay", FileMode.OpenOrCreate)
+        vStream.Seek(0, SeekOrigin.Begin)
+        tmMainToolbars.SaveAsBinary(vStream, True)
+        vStream.Close()
     End Sub
     Public Sub OpenToolbarsLayout()
-        Dim strReader As Stream = Nothing
+        Dim vStream As Stream = Nothing
         Try
             ' If the file is missing or unreadable, the error is ignored and the toolbars keep
             ' their current layout. Finally closes the stream either way.
-            strReader = New FileStream(Application.LocalUserAppDataPath & "\Settings\toolbars.lay", FileMode.Open)
-            strReader.Seek(0, SeekOrigin.Begin)
-            tmMainToolbars.LoadFromBinary(strReader)
+            vStream = New FileStream(Application.LocalUserAppDataPath & "\Settings\toolbars.lay", FileMode.Open)
+            vStream.Seek(0, SeekOrigin.Begin)
+            tmMainToolbars.LoadFromBinary(vStream)
         Catch ex As Exception
 
         Finally
-            If strReader IsNot Nothing Then
-                strReader.Close()
+            If vStream IsNot Nothing Then
+                vStream.Close()
             End If
         End Try
     End Sub

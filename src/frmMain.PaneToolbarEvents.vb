@@ -12,12 +12,12 @@ Partial Public Class frmMain
     ''' Ticks elapsed for the current balloon. -1 means a balloon was just shown and no tick has
     ''' passed.
     ''' </summary>
-    Private vETipC As Integer
+    Private vTipTicks As Integer
     ''' <summary>
     ''' The single balloon currently shown. ShowTip, DestroyTip and the tETip tick handler all
     ''' dispose whatever this holds.
     ''' </summary>
-    Private vTP As MessageBalloon
+    Private vBalloon As MessageBalloon
 
 #Region "Properties Grids"
 
@@ -25,8 +25,8 @@ Partial Public Class frmMain
     Private Sub UTMPasswordOptions_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMPasswordOptions.ToolClick
         ' Tool 0 is the categorized toggle and tool 1 the alphabetic toggle. These indexes must
         ' match this toolbar's layout.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(1)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(0)
+        Dim vAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(1)
+        Dim vCategorized As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPasswordOptions.Toolbars(0).Tools.Item(0)
         ' Runs before every tool key, including keys not handled below: under Mono a Refresh
         ' collapses all items, so after Expand All it would undo the expansion.
         pgvPasswordOptions.Refresh()
@@ -37,11 +37,11 @@ Partial Public Class frmMain
                 On Error Resume Next
                 ' The two independent toggles combine into four sort modes: both checked,
                 ' alphabetic only, categorized only, or neither.
-                If ESort.Checked And CSort.Checked Then
+                If vAlphabetic.Checked And vCategorized.Checked Then
                     pgvPasswordOptions.PropertySort = PropertySort.CategorizedAlphabetical
-                ElseIf ESort.Checked And Not CSort.Checked Then
+                ElseIf vAlphabetic.Checked And Not vCategorized.Checked Then
                     pgvPasswordOptions.PropertySort = PropertySort.Alphabetical
-                ElseIf Not ESort.Checked And CSort.Checked Then
+                ElseIf Not vAlphabetic.Checked And vCategorized.Checked Then
                     pgvPasswordOptions.PropertySort = PropertySort.Categorized
                 Else
                     pgvPasswordOptions.PropertySort = PropertySort.NoSort
@@ -92,8 +92,8 @@ Partial Public Class frmMain
     Private Sub UTMCharacterGroups_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMCharacterGroups.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3, not 0 and 1 as on the password
         ' options toolbar.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(3)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(2)
+        Dim vAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(3)
+        Dim vCategorized As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMCharacterGroups.Toolbars(0).Tools.Item(2)
         pgvCharacterGroups.Refresh()
         Select Case e.Tool.Key
             Case "Open Character Group Preset"
@@ -103,11 +103,11 @@ Partial Public Class frmMain
                 SaveGroupPreset("")
             Case "Categorized", "Alphabetic"
                 On Error Resume Next
-                If ESort.Checked And CSort.Checked Then
+                If vAlphabetic.Checked And vCategorized.Checked Then
                     pgvCharacterGroups.PropertySort = PropertySort.CategorizedAlphabetical
-                ElseIf ESort.Checked And Not CSort.Checked Then
+                ElseIf vAlphabetic.Checked And Not vCategorized.Checked Then
                     pgvCharacterGroups.PropertySort = PropertySort.Alphabetical
-                ElseIf Not ESort.Checked And CSort.Checked Then
+                ElseIf Not vAlphabetic.Checked And vCategorized.Checked Then
                     pgvCharacterGroups.PropertySort = PropertySort.Categorized
                 Else
                     pgvCharacterGroups.PropertySort = PropertySort.NoSort
@@ -124,8 +124,8 @@ Partial Public Class frmMain
     'File Dictionaries
     Private Sub UTMDictionaries_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMDictionaries.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(3)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(2)
+        Dim vAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(3)
+        Dim vCategorized As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDictionaries.Toolbars(0).Tools.Item(2)
         pgvDictionaries.Refresh()
         Select Case e.Tool.Key
             Case "Open Dictionary Preset"
@@ -134,11 +134,11 @@ Partial Public Class frmMain
                 SaveDictionaryPreset("")
             Case "Categorized", "Alphabetic"
                 On Error Resume Next
-                If ESort.Checked And CSort.Checked Then
+                If vAlphabetic.Checked And vCategorized.Checked Then
                     pgvDictionaries.PropertySort = PropertySort.CategorizedAlphabetical
-                ElseIf ESort.Checked And Not CSort.Checked Then
+                ElseIf vAlphabetic.Checked And Not vCategorized.Checked Then
                     pgvDictionaries.PropertySort = PropertySort.Alphabetical
-                ElseIf Not ESort.Checked And CSort.Checked Then
+                ElseIf Not vAlphabetic.Checked And vCategorized.Checked Then
                     pgvDictionaries.PropertySort = PropertySort.Categorized
                 Else
                     pgvDictionaries.PropertySort = PropertySort.NoSort
@@ -155,8 +155,8 @@ Partial Public Class frmMain
     'Database Dictionaries
     Private Sub UTMDBDictionaries_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMDBDictionaries.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(3)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(2)
+        Dim vAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(3)
+        Dim vCategorized As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMDBDictionaries.Toolbars(0).Tools.Item(2)
         pgvDBDictionaries.Refresh()
         Select Case e.Tool.Key
             Case "Open Dictionary Preset"
@@ -165,11 +165,11 @@ Partial Public Class frmMain
                 SaveDBDictionaryPreset("")
             Case "Categorized", "Alphabetic"
                 On Error Resume Next
-                If ESort.Checked And CSort.Checked Then
+                If vAlphabetic.Checked And vCategorized.Checked Then
                     pgvDBDictionaries.PropertySort = PropertySort.CategorizedAlphabetical
-                ElseIf ESort.Checked And Not CSort.Checked Then
+                ElseIf vAlphabetic.Checked And Not vCategorized.Checked Then
                     pgvDBDictionaries.PropertySort = PropertySort.Alphabetical
-                ElseIf Not ESort.Checked And CSort.Checked Then
+                ElseIf Not vAlphabetic.Checked And vCategorized.Checked Then
                     pgvDBDictionaries.PropertySort = PropertySort.Categorized
                 Else
                     pgvDBDictionaries.PropertySort = PropertySort.NoSort
@@ -186,8 +186,8 @@ Partial Public Class frmMain
     'Pronounceable
     Private Sub UTMPronounceable_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles UTMPronounceable.ToolClick
         ' On this toolbar the sort toggles are tools 2 and 3.
-        Dim ESort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(3)
-        Dim CSort As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(2)
+        Dim vAlphabetic As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(3)
+        Dim vCategorized As Infragistics.Win.UltraWinToolbars.StateButtonTool = UTMPronounceable.Toolbars(0).Tools.Item(2)
         pgvPronounceable.Refresh()
         Select Case e.Tool.Key
             Case "Open Pronounceable Options Preset"
@@ -196,11 +196,11 @@ Partial Public Class frmMain
                 SavePronounceablePreset("")
             Case "Categorized", "Alphabetic"
                 On Error Resume Next
-                If ESort.Checked And CSort.Checked Then
+                If vAlphabetic.Checked And vCategorized.Checked Then
                     pgvPronounceable.PropertySort = PropertySort.CategorizedAlphabetical
-                ElseIf ESort.Checked And Not CSort.Checked Then
+                ElseIf vAlphabetic.Checked And Not vCategorized.Checked Then
                     pgvPronounceable.PropertySort = PropertySort.Alphabetical
-                ElseIf Not ESort.Checked And CSort.Checked Then
+                ElseIf Not vAlphabetic.Checked And vCategorized.Checked Then
                     pgvPronounceable.PropertySort = PropertySort.Categorized
                 Else
                     pgvPronounceable.PropertySort = PropertySort.NoSort
@@ -253,11 +253,11 @@ Partial Public Class frmMain
         ' Counts ticks since ShowTip. Counting starts at -1, so the balloon closes on tick
         ' vNotifyTime + 1 (with vNotifyTime = 5, on the sixth tick). The timer then stays off
         ' until the next ShowTip.
-        vETipC += 1
-        If vETipC = vNotifyTime Then
-            vETipC = -1
-            If Not vTP Is Nothing Then
-                vTP.Dispose()
+        vTipTicks += 1
+        If vTipTicks = vNotifyTime Then
+            vTipTicks = -1
+            If Not vBalloon Is Nothing Then
+                vBalloon.Dispose()
             End If
             tETip.Enabled = False
         End If
@@ -289,11 +289,11 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Disposes the balloon but leaves vTP and the timer as they are.
+    ''' Disposes the balloon but leaves vBalloon and the timer as they are.
     ''' </summary>
     Public Sub DestroyTip()
-        If Not vTP Is Nothing Then
-            vTP.Dispose()
+        If Not vBalloon Is Nothing Then
+            vBalloon.Dispose()
         End If
     End Sub
 
@@ -304,10 +304,10 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub ShowTip(ByVal vType As TooltipIcon, ByVal vCaption As String, ByVal vText As String, ByVal vAlign As MessageTip.BalloonAlignment, ByVal vUseAP As Boolean, ByVal vParent As Control, ByVal vPosition As Point)
         tETip.Enabled = False
-        If Not vTP Is Nothing Then vTP.Dispose()
-        vETipC = -1
-        vTP = New MessageBalloon
-        With vTP
+        If Not vBalloon Is Nothing Then vBalloon.Dispose()
+        vTipTicks = -1
+        vBalloon = New MessageBalloon
+        With vBalloon
             .Align = vAlign
             .TitleIcon = vType
             .UseAbsolutePositioning = vUseAP

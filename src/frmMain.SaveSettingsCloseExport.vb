@@ -268,13 +268,13 @@ Partial Public Class frmMain
         Dim fDSave As New SaveFileDialog
         Dim i As Integer
 
-        Dim vExtension, vDS As String
-        Dim vDoc As DataSet
+        Dim vExtension, vText As String
+        Dim vDataSet As DataSet
 
         Dim start As Integer
         Dim ending As Integer
 
-        vDS = ""
+        vText = ""
 
         With fDSave
             .Title = "Export Password List to..."
@@ -288,7 +288,7 @@ Partial Public Class frmMain
         vDialogResult = fDSave.ShowDialog()
 
         If vDialogResult = DialogResult.OK Then
-            vDS = ""
+            vText = ""
             ' The format comes from the last four characters of the name, in any case, so only
             ' .txt, .csv, .xml and .xls match; any other ending writes no file.
             vExtension = LCase(Microsoft.VisualBasic.Right(fDSave.FileName, 4))
@@ -304,13 +304,13 @@ Partial Public Class frmMain
                     ' "a<Tab>b<CR><LF>c<Tab>d" with no trailing newline.
                     If i < vPasswordLists(doc).DataTable.Rows.Count - 1 Then
                         ' Only the first two columns are written.
-                        vDS &= vPasswordLists(doc).DataTable.Rows(i)(0) & vbTab & vPasswordLists(doc).DataTable.Rows(i)(1) & vbCrLf
+                        vText &= vPasswordLists(doc).DataTable.Rows(i)(0) & vbTab & vPasswordLists(doc).DataTable.Rows(i)(1) & vbCrLf
                     Else
-                        vDS &= vPasswordLists(doc).DataTable.Rows(i)(0) & vbTab & vPasswordLists(doc).DataTable.Rows(i)(1)
+                        vText &= vPasswordLists(doc).DataTable.Rows(i)(0) & vbTab & vPasswordLists(doc).DataTable.Rows(i)(1)
                     End If
                 Next
 
-                WriteToFile(vDS, fDSave.FileName, False) 'no cursor change
+                WriteToFile(vText, fDSave.FileName, False) 'no cursor change
             ElseIf vExtension = ".csv" Then
                 start = 0
                 ending = vPasswordLists(doc).DataTable.Rows.Count - 1
@@ -318,20 +318,20 @@ Partial Public Class frmMain
                 For i = start To ending
                     If i < vPasswordLists(doc).DataTable.Rows.Count - 1 Then
                         ' Values are joined by a comma, each quoted where it holds a comma, a quote or a line break.
-                        vDS &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1)) & vbCrLf
+                        vText &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1)) & vbCrLf
                     Else
-                        vDS &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1))
+                        vText &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1))
                     End If
                 Next
 
-                WriteToFile(vDS, fDSave.FileName, False) 'no cursor change
+                WriteToFile(vText, fDSave.FileName, False) 'no cursor change
             ElseIf vExtension = ".xml" Then
                 ' A DataTable can belong to only one DataSet. Once added here it stays in the new
                 ' DataSet, so later exports of this list take the other branch.
                 If vPasswordLists(doc).DataTable.DataSet Is Nothing Then
-                    vDoc = New DataSet()
-                    vDoc.Tables.Add(vPasswordLists(doc).DataTable)
-                    vDoc.WriteXml(fDSave.FileName)
+                    vDataSet = New DataSet()
+                    vDataSet.Tables.Add(vPasswordLists(doc).DataTable)
+                    vDataSet.WriteXml(fDSave.FileName)
                 Else
                     ' Writes every table in that DataSet, not only this list's table.
                     vPasswordLists(doc).DataTable.DataSet.WriteXml(fDSave.FileName)
