@@ -317,7 +317,7 @@ Partial Public Class frmMain
 
         ' Command() returns the whole argument string. Quotes are stripped so a quoted path can be
         ' passed to DoOpen, and several arguments end up as one string.
-        vCmdLn = Replace(Command(), Chr(34), "")
+        vCmdLn = Replace(Command(), ControlChars.Quote, "")
 
         ' InStr compares case-sensitively by default, so an argument ending in ".PWL" takes the
         ' new-document branch.

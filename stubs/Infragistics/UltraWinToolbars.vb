@@ -1009,7 +1009,7 @@ Namespace Infragistics.Win.UltraWinToolbars
             Dim target As System.Windows.Forms.Control = System.Windows.Forms.Control.FromChildHandle(m.HWnd)
             If m.HWnd = IntPtr.Zero AndAlso Form.ActiveForm Is Nothing Then target = mContainer
             If mContainer Is Nothing OrElse target Is Nothing OrElse target.FindForm() IsNot mContainer.FindForm() Then Return False
-            Dim keyData As Integer = CInt(m.WParam.ToInt64() And &HFFFF) Or CInt(Control.ModifierKeys)
+            Dim keyData As Integer = CInt(m.WParam.ToInt64() And Keys.KeyCode) Or CInt(Control.ModifierKeys)
             ' Alt and a letter of the menu bar open its menu, before a toolbar button of that letter.
             If keyData >= (Keys.Alt Or Keys.A) AndAlso keyData <= (Keys.Alt Or Keys.Z) Then
                 For Each tb As UltraToolbar In Toolbars
