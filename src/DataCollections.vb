@@ -136,8 +136,7 @@ Public Class PasswordLists
 
     Public Function Add(ByVal pl As PasswordList) As Integer
         ' Returns the index at which the document was stored.
-        Dim idx As Integer = List.Add(pl)
-        Return idx
+        Return List.Add(pl)
     End Function
 
     Public Sub Insert(ByVal Index As Integer, ByVal pl As PasswordList)
@@ -178,8 +177,7 @@ Public Class DataViews
     End Property
 
     Public Function Add(ByVal dv As DataView) As Integer
-        Dim idx As Integer = List.Add(dv)
-        Return idx
+        Return List.Add(dv)
     End Function
 
     Public Sub Insert(ByVal Index As Integer, ByVal dv As DataView)

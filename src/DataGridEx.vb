@@ -103,10 +103,8 @@ Public Class DataGridEx
                 Dim vTempNewDT As DataTable
                 vTempDT = DataSource
                 vTempNewDT = New DataTable("SelectedRecords")
-                Dim col1 As New DataColumn("password", GetType(System.String))
-                vTempNewDT.Columns.Add(col1)
-                Dim col2 As New DataColumn("username", GetType(System.String))
-                vTempNewDT.Columns.Add(col2)
+                vTempNewDT.Columns.Add(New DataColumn("password", GetType(System.String)))
+                vTempNewDT.Columns.Add(New DataColumn("username", GetType(System.String)))
                 ' Grid rows are counted in the order of the table's view, which the grid shows.
                 For vSelectedRowEnum = 0 To vTempDT.DefaultView.Count - 1
                     If IsSelected(vSelectedRowEnum) Then

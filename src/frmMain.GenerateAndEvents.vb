@@ -345,8 +345,7 @@ Partial Public Class frmMain
 
     'Printing
     Private Sub PrintDocumentPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Dim vGraphics As Graphics = e.Graphics
-        Dim vHasMorePages As Boolean = Main.vDataGridPrinter.DrawDataGrid(vGraphics)
+        Dim vHasMorePages As Boolean = Main.vDataGridPrinter.DrawDataGrid(e.Graphics)
         'If your application comes with its own print preview dialog you will
         'need to set the "HasMorePages" property of the print page event arguments 
         'each time a page is printed to let the application know whether to 

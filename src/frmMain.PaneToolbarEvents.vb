@@ -333,7 +333,6 @@ Partial Public Class frmMain
         Dim GridTable As New DataTable
         GridTable.TableName = "MainTable"
         GridTable.Columns.Add()
-        Dim ncSTR As String
         With GridTable.Columns.Item(0)
             .Caption = "Password"
             .ColumnName = "Password"
@@ -349,7 +348,6 @@ Partial Public Class frmMain
         ' into that document's DataTable.
         cGrid = doclist.ActiveDocument.Controls(0)
         cSel = cGrid.SelectedRows
-        ncSTR = ""
         ' An empty selection array gives UBound = -1, so the loop is skipped and an empty
         ' two-column table is returned.
         For c = 0 To UBound(cSel)

@@ -271,9 +271,6 @@ Partial Public Class frmMain
         Dim vExtension, vText As String
         Dim vDataSet As DataSet
 
-        Dim start As Integer
-        Dim ending As Integer
-
         vText = ""
 
         With fDSave
@@ -294,12 +291,8 @@ Partial Public Class frmMain
             vExtension = LCase(Microsoft.VisualBasic.Right(fDSave.FileName, 4))
 
             If vExtension = ".txt" Then
-                start = 0
-                ' With an empty table ending is -1, the loop does not run, and an empty file is
-                ' written.
-                ending = vPasswordLists(doc).DataTable.Rows.Count - 1
-
-                For i = start To ending
+                ' With an empty table the loop does not run, and an empty file is written.
+                For i = 0 To vPasswordLists(doc).DataTable.Rows.Count - 1
                     ' A line break goes after every row but the last, so two rows give
                     ' "a<Tab>b<CR><LF>c<Tab>d" with no trailing newline.
                     If i < vPasswordLists(doc).DataTable.Rows.Count - 1 Then
@@ -312,10 +305,7 @@ Partial Public Class frmMain
 
                 WriteToFile(vText, fDSave.FileName, False) 'no cursor change
             ElseIf vExtension = ".csv" Then
-                start = 0
-                ending = vPasswordLists(doc).DataTable.Rows.Count - 1
-
-                For i = start To ending
+                For i = 0 To vPasswordLists(doc).DataTable.Rows.Count - 1
                     If i < vPasswordLists(doc).DataTable.Rows.Count - 1 Then
                         ' Values are joined by a comma, each quoted where it holds a comma, a quote or a line break.
                         vText &= CsvField(vPasswordLists(doc).DataTable.Rows(i)(0)) & "," & CsvField(vPasswordLists(doc).DataTable.Rows(i)(1)) & vbCrLf
