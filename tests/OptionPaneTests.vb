@@ -58,15 +58,15 @@ Public Class OptionPaneTests
     <Test()> _
     Public Sub ResetPutsBackTheStartValueInEveryPane()
         Dim f As frmMain = StartProgram()
-        Dim e As DPGEngine.Engine = Main.vEngine
-        Dim vKept() As Object = {e.PasswordOptions.PasswordLength, e.CharacterGroups.Numbers, e.Dictionaries.DefaultDictionary.MinLength, e.DBDictionaries.Dictionaries, e.PronounceableOptions.NumbersPosition}
+        Dim vEngine As DPGEngine.Engine = Main.vEngine
+        Dim vKept() As Object = {vEngine.PasswordOptions.PasswordLength, vEngine.CharacterGroups.Numbers, vEngine.Dictionaries.DefaultDictionary.MinLength, vEngine.DBDictionaries.Dictionaries, vEngine.PronounceableOptions.NumbersPosition}
         Try
-            e.PasswordOptions.PasswordLength = New DPGEngine.LengthRange(6, 8)
-            e.CharacterGroups.Numbers = New DPGEngine.CharacterGroup With {.Name = "Numbers", .Characters = "01"}
-            e.Dictionaries.DefaultDictionary.MinLength = 3
-            e.DBDictionaries.Dictionaries = New DPGEngine.DBDictionariesCollection
-            e.DBDictionaries.Dictionaries.Add(New DPGEngine.DBDictionary)
-            e.PronounceableOptions.NumbersPosition = DPGEngine.Pronounceable.eNumbersPosition.AtEnd
+            vEngine.PasswordOptions.PasswordLength = New DPGEngine.LengthRange(6, 8)
+            vEngine.CharacterGroups.Numbers = New DPGEngine.CharacterGroup With {.Name = "Numbers", .Characters = "01"}
+            vEngine.Dictionaries.DefaultDictionary.MinLength = 3
+            vEngine.DBDictionaries.Dictionaries = New DPGEngine.DBDictionariesCollection
+            vEngine.DBDictionaries.Dictionaries.Add(New DPGEngine.DBDictionary)
+            vEngine.PronounceableOptions.NumbersPosition = DPGEngine.Pronounceable.eNumbersPosition.AtEnd
 
             RightClickTool(f.pgvPasswordOptions, "poReset", "Length")
             RightClickTool(f.pgvCharacterGroups, "cgReset", "Numbers")
@@ -74,17 +74,17 @@ Public Class OptionPaneTests
             RightClickTool(f.pgvDBDictionaries, "dbdReset", "Data-Bound Dictionaries")
             RightClickTool(f.pgvPronounceable, "pnReset", "Numbers Position")
 
-            Assert.AreEqual("8 - 8", e.PasswordOptions.PasswordLength.ToString())
-            Assert.AreEqual(New Object() {"", 6}, New Object() {e.CharacterGroups.Numbers.Characters, e.CharacterGroups.Numbers.Density})
-            Assert.AreEqual(1, e.Dictionaries.DefaultDictionary.MinLength)
-            Assert.AreEqual(0, e.DBDictionaries.Dictionaries.Count)
-            Assert.AreEqual(DPGEngine.Pronounceable.eNumbersPosition.Mix, e.PronounceableOptions.NumbersPosition)
+            Assert.AreEqual("8 - 8", vEngine.PasswordOptions.PasswordLength.ToString())
+            Assert.AreEqual(New Object() {"", 6}, New Object() {vEngine.CharacterGroups.Numbers.Characters, vEngine.CharacterGroups.Numbers.Density})
+            Assert.AreEqual(1, vEngine.Dictionaries.DefaultDictionary.MinLength)
+            Assert.AreEqual(0, vEngine.DBDictionaries.Dictionaries.Count)
+            Assert.AreEqual(DPGEngine.Pronounceable.eNumbersPosition.Mix, vEngine.PronounceableOptions.NumbersPosition)
         Finally
-            e.PasswordOptions.PasswordLength = vKept(0)
-            e.CharacterGroups.Numbers = vKept(1)
-            e.Dictionaries.DefaultDictionary.MinLength = vKept(2)
-            e.DBDictionaries.Dictionaries = vKept(3)
-            e.PronounceableOptions.NumbersPosition = vKept(4)
+            vEngine.PasswordOptions.PasswordLength = vKept(0)
+            vEngine.CharacterGroups.Numbers = vKept(1)
+            vEngine.Dictionaries.DefaultDictionary.MinLength = vKept(2)
+            vEngine.DBDictionaries.Dictionaries = vKept(3)
+            vEngine.PronounceableOptions.NumbersPosition = vKept(4)
         End Try
     End Sub
 

@@ -106,7 +106,7 @@ Namespace Infragistics.Win.UltraWinStatusBar
         Private WithEvents mTimer As New Timer With {.Interval = 250}
         Private mTip As New ToolTip
         Private mTipText As String = ""
-        Private mKeys As String = ""
+        Private mKeyStates As String = ""
         Private mInsert As Boolean
 
         Public Sub New()
@@ -138,7 +138,7 @@ Namespace Infragistics.Win.UltraWinStatusBar
             For Each k As KeyState In [Enum].GetValues(GetType(KeyState))
                 states &= If(IsOn(k), "1", "0")
             Next
-            If states <> mKeys Then mKeys = states : Invalidate()
+            If states <> mKeyStates Then mKeyStates = states : Invalidate()
         End Sub
 
         Private Function IsOn(k As KeyState) As Boolean
@@ -189,11 +189,11 @@ Namespace Infragistics.Win.UltraWinStatusBar
         ' The tooltip of the panel under the pointer.
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
-            Dim text As String = ""
+            Dim tip As String = ""
             For Each pb As KeyValuePair(Of UltraStatusPanel, Rectangle) In PanelBounds()
-                If pb.Value.Contains(e.Location) Then text = pb.Key.ToolTipText
+                If pb.Value.Contains(e.Location) Then tip = pb.Key.ToolTipText
             Next
-            If text <> mTipText Then mTipText = text : mTip.SetToolTip(Me, text)
+            If tip <> mTipText Then mTipText = tip : mTip.SetToolTip(Me, tip)
         End Sub
     End Class
 

@@ -629,19 +629,19 @@ Namespace Infragistics.Win.UltraWinToolbars
         ' Sizes and rectangles are worked out as in a top area and turned for a side area.
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
-            Dim strips As List(Of ToolStrip) = Controls.OfType(Of ToolStrip)().Where(Function(s) Bar(s).Visible).OrderBy(Function(s) Bar(s).DockedRow).ThenBy(Function(s) Bar(s).DockedColumn).ToList()
+            Dim strips As List(Of ToolStrip) = Controls.OfType(Of ToolStrip)().Where(Function(s) ToolbarOf(s).Visible).OrderBy(Function(s) ToolbarOf(s).DockedRow).ThenBy(Function(s) ToolbarOf(s).DockedColumn).ToList()
             Dim sizes As List(Of Size) = strips.Select(Function(s) StripSize(s)).ToList()
             Dim room As Integer = Turn(Size).Width
             Dim rowStart, along, thick As Integer
             For i As Integer = 0 To strips.Count - 1
                 ' A strip that does not fit on the rest of its row starts a new one.
-                If i > 0 AndAlso (Bar(strips(i)).DockedRow <> Bar(strips(i - 1)).DockedRow OrElse along + sizes(i).Width > room) Then
+                If i > 0 AndAlso (ToolbarOf(strips(i)).DockedRow <> ToolbarOf(strips(i - 1)).DockedRow OrElse along + sizes(i).Width > room) Then
                     rowStart += thick : along = 0 : thick = 0
                 End If
                 Dim ps As Size = sizes(i)
                 ' The last strip of a row takes the rest of it (tools that do not fit go to the
                 ' strip's overflow menu).
-                If i = strips.Count - 1 OrElse Bar(strips(i + 1)).DockedRow <> Bar(strips(i)).DockedRow OrElse along + ps.Width + sizes(i + 1).Width > room Then ps.Width = room - along
+                If i = strips.Count - 1 OrElse ToolbarOf(strips(i + 1)).DockedRow <> ToolbarOf(strips(i)).DockedRow OrElse along + ps.Width + sizes(i + 1).Width > room Then ps.Width = room - along
                 strips(i).Bounds = Turn(New Rectangle(along, rowStart, ps.Width, ps.Height))
                 along += ps.Width
                 thick = Math.Max(thick, ps.Height)
@@ -668,7 +668,7 @@ Namespace Infragistics.Win.UltraWinToolbars
             Return If(Horizontal, r, New Rectangle(r.Y, r.X, r.Height, r.Width))
         End Function
 
-        Private Shared Function Bar(s As ToolStrip) As UltraToolbar
+        Private Shared Function ToolbarOf(s As ToolStrip) As UltraToolbar
             Return CType(s.Tag, UltraToolbar)
         End Function
     End Class

@@ -360,13 +360,13 @@ Namespace TD.SandDock
 
         Private Const CaptionHeight As Integer = 18
         Private Const TabHeight As Integer = 22
-        Private ReadOnly mDocuments As Boolean
+        Private ReadOnly mForDocuments As Boolean
         Private ReadOnly mContent As New Panel()
         Private mPanes As New List(Of DockControl)
         Private mSelected As DockControl
 
-        Public Sub New(ByVal documents As Boolean)
-            mDocuments = documents
+        Public Sub New(ByVal forDocuments As Boolean)
+            mForDocuments = forDocuments
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
             mContent.Dock = DockStyle.Fill
             Controls.Add(mContent)
@@ -380,7 +380,7 @@ Namespace TD.SandDock
                 vPane.Dock = DockStyle.Fill
                 vPane.Visible = vPane Is selected
             Next
-            If mDocuments Then
+            If mForDocuments Then
                 Padding = New Padding(0, TabHeight, 0, 0)
             Else
                 Padding = New Padding(0, CaptionHeight, 0, If(panes.Count > 1, TabHeight, 0))
@@ -399,9 +399,9 @@ Namespace TD.SandDock
                 vTotal += w
             Next
             ' Too many tabs for the strip: all get narrower (none runs under the close button).
-            Dim vRoom As Integer = Width - If(mDocuments, 28, 4)
+            Dim vRoom As Integer = Width - If(mForDocuments, 28, 4)
             Dim x As Integer = 2
-            Dim y As Integer = If(mDocuments, 3, Height - TabHeight)
+            Dim y As Integer = If(mForDocuments, 3, Height - TabHeight)
             For Each w As Integer In vWidths
                 If vTotal + vWidths.Count > vRoom Then w = Math.Max(1, w * (vRoom - vWidths.Count) \ vTotal)
                 vBounds.Add(New Rectangle(x, y, w, TabHeight - 3))
@@ -420,7 +420,7 @@ Namespace TD.SandDock
             Dim vFormat As New StringFormat(StringFormatFlags.NoWrap)
             vFormat.LineAlignment = StringAlignment.Center
             vFormat.Trimming = StringTrimming.EllipsisCharacter
-            If Not mDocuments AndAlso mSelected IsNot Nothing Then
+            If Not mForDocuments AndAlso mSelected IsNot Nothing Then
                 Dim vCaption As New Rectangle(0, 0, Width, CaptionHeight)
                 g.FillRectangle(If(mSelected.Enabled, SystemBrushes.ActiveCaption, SystemBrushes.InactiveCaption), vCaption)
                 vCaption.Inflate(-4, 0)
@@ -428,7 +428,7 @@ Namespace TD.SandDock
                     g.DrawString(mSelected.Text, vBold, If(mSelected.Enabled, SystemBrushes.ActiveCaptionText, SystemBrushes.GrayText), vCaption, vFormat)
                 End Using
             End If
-            If mDocuments OrElse mPanes.Count > 1 Then
+            If mForDocuments OrElse mPanes.Count > 1 Then
                 Dim vBounds As List(Of Rectangle) = TabBounds()
                 For i As Integer = 0 To mPanes.Count - 1
                     Dim vPane As DockControl = mPanes(i)
@@ -447,7 +447,7 @@ Namespace TD.SandDock
                     End If
                     g.DrawString(vPane.TabText, Font, If(vPane.Enabled, SystemBrushes.ControlText, SystemBrushes.GrayText), vText, vFormat)
                 Next
-                If mDocuments Then
+                If mForDocuments Then
                     Dim c As Rectangle = CloseBounds()
                     g.DrawRectangle(SystemPens.ControlDark, c)
                     c.Inflate(-4, -4)
@@ -461,12 +461,12 @@ Namespace TD.SandDock
 
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
-            If mDocuments AndAlso CloseBounds().Contains(e.Location) Then
+            If mForDocuments AndAlso CloseBounds().Contains(e.Location) Then
                 mSelected.Activate()
                 CType(Parent, DocumentContainer).CloseActiveDocument()
                 Return
             End If
-            If Not mDocuments AndAlso mPanes.Count < 2 Then Return
+            If Not mForDocuments AndAlso mPanes.Count < 2 Then Return
             Dim vBounds As List(Of Rectangle) = TabBounds()
             For i As Integer = 0 To mPanes.Count - 1
                 If vBounds(i).Contains(e.Location) Then
