@@ -34,7 +34,7 @@ Public Class PasswordList
             Me._Modified = value
 
             ' Broadcast an event to say that the Modified state has changed
-            ' This is handled in the Main.vb file
+            ' This is handled by frmMain's DocumentModified
             RaiseEvent ModifiedChanged(value)
         End Set
     End Property

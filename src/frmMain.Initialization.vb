@@ -289,9 +289,9 @@ Partial Public Class frmMain
 
         ' All three popup menus share one handler, which syncs the description check items with
         ' each grid's HelpVisible before a menu opens.
-        AddHandler CType(tmMainToolbars.Tools("cmPO"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf InfraPGContext
-        AddHandler CType(tmMainToolbars.Tools("cmCG"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf InfraPGContext
-        AddHandler CType(tmMainToolbars.Tools("cmD"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf InfraPGContext
+        AddHandler CType(tmMainToolbars.Tools("cmPO"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf PropertyGridMenu_BeforeToolActivate
+        AddHandler CType(tmMainToolbars.Tools("cmCG"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf PropertyGridMenu_BeforeToolActivate
+        AddHandler CType(tmMainToolbars.Tools("cmD"), Infragistics.Win.UltraWinToolbars.PopupMenuTool).BeforeToolActivate, AddressOf PropertyGridMenu_BeforeToolActivate
 
         AddHandler vEngine.PasswordGenerated, AddressOf PasswordGeneratedH
         AddHandler vEngine.UsernameGenerated, AddressOf UsernameGeneratedH
@@ -375,7 +375,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub InfraPGContext(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.CancelableToolEventArgs)
+    Private Sub PropertyGridMenu_BeforeToolActivate(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.CancelableToolEventArgs)
         CType(tmMainToolbars.Tools("poDescription"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = pgvPasswordOptions.HelpVisible
         CType(tmMainToolbars.Tools("cgDescription"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = pgvCharacterGroups.HelpVisible
         CType(tmMainToolbars.Tools("dDescription"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = pgvDictionaries.HelpVisible

@@ -24,7 +24,7 @@ Partial Public Class frmMain
     ''' when vSaveSGUI is set.
     ''' </summary>
     Private Sub LoadMiscSettings()
-        Dim vTempStr As String, vTempInt As Integer, vTempBool, vTempBool2, vTempBool3, vTempBool4, vTempBool5 As Boolean
+        Dim vTempStr As String, vTempInt As Integer, vTempBool, vCGExpand, vDExpand, vDBDExpand, vPExpand As Boolean
         ' Any failing read, such as CInt on a missing value, jumps to the empty Catch. The steps
         ' already applied stay in force, and everything after the failure, including SetPGTBSort,
         ' is skipped silently.
@@ -99,24 +99,24 @@ Partial Public Class frmMain
                 pgvPronounceable.PropertySort = CInt(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvPronounceableSort", False))
                 'Property Grid expand state
                 vTempBool = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvPasswordOptionsExpand", False))
-                vTempBool2 = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvCharacterGroupsExpand", False))
-                vTempBool3 = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvDictionariesExpand", False))
-                vTempBool4 = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvDBDictionariesExpand", False))
-                vTempBool5 = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvPronounceableExpand", False))
+                vCGExpand = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvCharacterGroupsExpand", False))
+                vDExpand = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvDictionariesExpand", False))
+                vDBDExpand = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvDBDictionariesExpand", False))
+                vPExpand = CBool(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "pgvPronounceableExpand", False))
                 ' The tool indexes are positional: Tools(2) on the password options toolbar and
                 ' Tools(4) on the others. Reordering those toolbars changes which button receives
                 ' the saved expand state.
                 CType(UTMPasswordOptions.Toolbars(0).Tools(2), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vTempBool
-                CType(UTMCharacterGroups.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vTempBool2
-                CType(UTMDictionaries.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vTempBool3
-                CType(UTMDBDictionaries.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vTempBool4
-                CType(UTMPronounceable.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vTempBool5
+                CType(UTMCharacterGroups.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vCGExpand
+                CType(UTMDictionaries.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vDExpand
+                CType(UTMDBDictionaries.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vDBDExpand
+                CType(UTMPronounceable.Toolbars(0).Tools(4), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked = vPExpand
                 ' A False value leaves the grid as it is rather than collapsing it.
                 If vTempBool = True Then pgvPasswordOptions.ExpandAllGridItems()
-                If vTempBool2 = True Then pgvCharacterGroups.ExpandAllGridItems()
-                If vTempBool3 = True Then pgvDictionaries.ExpandAllGridItems()
-                If vTempBool4 = True Then pgvDBDictionaries.ExpandAllGridItems()
-                If vTempBool5 = True Then pgvPronounceable.ExpandAllGridItems()
+                If vCGExpand = True Then pgvCharacterGroups.ExpandAllGridItems()
+                If vDExpand = True Then pgvDictionaries.ExpandAllGridItems()
+                If vDBDExpand = True Then pgvDBDictionaries.ExpandAllGridItems()
+                If vPExpand = True Then pgvPronounceable.ExpandAllGridItems()
                 'Mask width
                 gMasks.TableStyles(0).GridColumnStyles(0).Width = CInt(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "MWidth1", False))
                 gMasks.TableStyles(0).GridColumnStyles(1).Width = CInt(GetKeyValue("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Strings.Left(Application.ProductVersion, 8) & "\\Settings\\Misc\\", "MWidth2", False))

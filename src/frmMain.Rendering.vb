@@ -346,8 +346,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub MRUs()
         Dim mnuRecentFiles As Infragistics.Win.UltraWinToolbars.PopupMenuTool = tmMainToolbars.Tools("Recent Files")
-        Dim arrKey() As String
-        Dim intI As Integer
+        Dim arrValueNames() As String
         Dim intX As Integer
         Dim btnMRU As Infragistics.Win.UltraWinToolbars.ButtonTool
 
@@ -361,21 +360,20 @@ Partial Public Class frmMain
 
         ' Only the first 8 characters of the product version go into the key, so the list is kept
         ' per version. A shorter version string is used whole.
-        arrKey = MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValueNames
+        arrValueNames = MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValueNames
         ' With no saved values GetValueNames returns an empty array, UBound is -1 and vMRUs
         ' becomes an empty array rather than Nothing, so the loops below run zero times.
-        ReDim Preserve vMRUs(UBound(arrKey))
-        If UBound(arrKey) >= 0 Then
+        ReDim Preserve vMRUs(UBound(arrValueNames))
+        If UBound(arrValueNames) >= 0 Then
             'Read MRUs.
-            For intX = 0 To UBound(arrKey)
+            For intX = 0 To UBound(arrValueNames)
                 ' Values are read by name from the last, "n", down to "1", so the newest comes
                 ' first (GetValueNames keeps no order under Mono).
-                vMRUs(intX) = CStr(MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValue(CStr(UBound(arrKey) + 1 - intX)))
+                vMRUs(intX) = CStr(MiscFunctions.GetKey("SOFTWARE\\Valmelor\\Password Generator\\Trial\\" & Microsoft.VisualBasic.Left(Application.ProductVersion, 8) & "\\Settings\\MRUS").GetValue(CStr(UBound(arrValueNames) + 1 - intX)))
             Next intX
         End If
         'Add MRUs to menu.
         If vMRUs IsNot Nothing Then
-            intI = mnuRecentFiles.Tools.Count
             For intX = 0 To UBound(vMRUs)
                 btnMRU = New Infragistics.Win.UltraWinToolbars.ButtonTool("mru" & vMRUs(intX))
                 btnMRU.SharedProps.Caption = vMRUs(intX)

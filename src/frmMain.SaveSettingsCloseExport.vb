@@ -185,9 +185,6 @@ Partial Public Class frmMain
         Dim dc As TD.SandDock.DockControl
         Dim vList As Integer
 
-        Dim i As Integer = 0 'This is for RemoveDocument below which is why we don't have a For ... Next loop,
-        'because this loop is unreliable due to the Collection gets changed after RemoveDocument.
-
         For Each dc In doclist.Documents
             vList = dc.Tag
 
@@ -221,8 +218,6 @@ Partial Public Class frmMain
             vPasswordLists(vList).IsClosed = True
 
             RemoveDocumentMenuItem(vList)
-
-            i += 1
 
             doclist.RemoveDocument(dc)
         Next
